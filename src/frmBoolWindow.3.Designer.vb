@@ -1,0 +1,52 @@
+Partial Class frmBoolWindow
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cbMinimize As System.Windows.Forms.CheckBox
+    Friend WithEvents cbInvert As System.Windows.Forms.CheckBox
+    Friend WithEvents cbSortNames As System.Windows.Forms.CheckBox
+    Friend WithEvents cbTruthTable As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdDoIt As System.Windows.Forms.Button
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SelectAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents mnuPageSetup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PasteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblMoveFence As System.Windows.Forms.Label
+    Friend WithEvents mnuWeb As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents separator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuUndo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRedo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents NewToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents OpenToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SaveToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PrintToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolStripSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CutToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CopyToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PasteToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents HelpToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents PrintPreviewToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PrintPreviewDialog1 As System.Windows.Forms.PrintPreviewDialog
+    Friend WithEvents PageSetupToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrintPreviewToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PrintToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SaveToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuSupport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents StatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusLabel2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents cbInputEqn As System.Windows.Forms.CheckBox
+    Friend WithEvents cbInComments As System.Windows.Forms.CheckBox
+    Friend WithEvents cbSynTable As System.Windows.Forms.CheckBox
+    Friend WithEvents mnuDebug As System.Windows.Forms.ToolStripMenuItem
+End Class

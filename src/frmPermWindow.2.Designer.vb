@@ -1,0 +1,3 @@
+Partial Class frmPermWindow
+	Inherits System.Windows.Forms.Form
+End Class

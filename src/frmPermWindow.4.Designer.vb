@@ -1,0 +1,4 @@
+Partial Class frmPermWindow
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -176,4 +176,37 @@ Module SYN_Globals_h
 	Friend Oz As Integer = 8
 	Friend L_R As Integer = 9
 	Friend L_F As Integer = 10
+
+    ' The simulator's names for e_h.Logic_Primitive_type and e_h.Logic_class_type.
+    Friend Const DFF As Integer = e_h.Logic_Primitive_type.dff_c
+    Friend Const DFFR As Integer = e_h.Logic_Primitive_type.dff_cp
+    Friend Enum SignalClass
+        Combinatorial = e_h.Logic_class_type.wire
+    End Enum
+    Friend Enum SSc_P
+        BUF = e_h.Logic_Primitive_type.buf
+        INV = e_h.Logic_Primitive_type.inv
+        AND_from_io = e_h.Logic_Primitive_type.and_gate
+        OR_from_io = e_h.Logic_Primitive_type.or_gate
+        XOR_iop = e_h.Logic_Primitive_type.xor_gate
+        NAND_iop = e_h.Logic_Primitive_type.nand_gate
+        NOR_iop = e_h.Logic_Primitive_type.nor_gate
+        XNOR_iop = e_h.Logic_Primitive_type.xnor_gate
+        DFFR = e_h.Logic_Primitive_type.dff_c
+        DFFSR = e_h.Logic_Primitive_type.dff_cp
+        ROM = e_h.Logic_Primitive_type.rom
+        RAM = e_h.Logic_Primitive_type.ram
+        ALU = e_h.Logic_Primitive_type.alu
+    End Enum
+    Friend Enum SSc_LogCl
+        mod_gate = e_h.Logic_class_type.logic_gate
+        reserved = e_h.Logic_class_type.oscil
+        dff_gate = e_h.Logic_class_type.d_ff
+        mod_nport = e_h.Logic_class_type.Memory
+    End Enum
+    Friend Enum clss
+        osc = e_h.Logic_class_type.oscil
+        mem = e_h.Logic_class_type.Memory
+        macro = e_h.Logic_class_type.MSI
+    End Enum
 End Module

@@ -98,14 +98,13 @@ Module SubMain
     ''' <summary>
     ''' Both fill their ByRef argument. SS_Main uses the frequency call to set QPC_Freq at startup.
     ''' </summary>
-    Friend Declare Function QueryPerformanceCounter Lib "Kernel32" (ByRef X As Long) As Boolean
-    Friend Declare Function QueryPerformanceFrequency Lib "Kernel32" (ByRef X As Long) As Boolean
 
     ''' <summary>
     ''' Indices 0 to 200. Load_Config and Save_Config only read and write indices 1 to 200, so index
     ''' 0 is always left empty.
     ''' </summary>
     Friend Str_Config(200) As String
+    Friend Const open_help_web As Integer = 94 ' Str_Config slot of the help source: "0" built-in, "1" web
     Friend VB_Command_Args As String = ""
     ''' <summary>
     ''' True whenever the trimmed command line is non-empty. It selects the batch branch in SS_Main
@@ -114,7 +113,6 @@ Module SubMain
     Friend Command_Line_App As Boolean = False
 
 
-    Friend Declare Function GetKeyState Lib "user32" (ByVal nVirtKey As Integer) As Short
     ''' <summary>
     ''' Fixed library part names. The final separator entry marks where Add_Macros inserts macro
     ''' names in partsLB_list.

@@ -196,4 +196,30 @@ Module e_h
              "dff", "dff_c", "dff_cp", "osc2", "osc4", "osc6", "osc8", _
              "rom", "ram", "alu"}
 
+    '--------------------- SYN class, primitive, parts-mode and pin-name codes --------------------
+    ' The same values as Logic_class_type, Logic_Primitive_type, Parts_mode_type and Pin_name_type,
+    ' under the names the synthesis modules use.
+    Friend Const syn_comb As Integer = Logic_class_type.logic_gate
+    Friend Const syn_Seq As Integer = Logic_class_type.d_ff
+    Friend Const syn_ROM As Integer = Logic_class_type.Memory
+    Friend Const syn_Inv As Integer = Logic_Primitive_type.inv
+    Friend Const syn_nand_1 As Integer = Logic_Primitive_type.nand_gate
+    Friend Const syn_nor_1 As Integer = Logic_Primitive_type.and_gate
+    Friend Const syn_nor_2 As Integer = Logic_Primitive_type.nor_gate
+    Friend Const syn_nor_3 As Integer = Logic_Primitive_type.or_gate
+    Friend Const syn_clock As Integer = Parts_mode_type.Normal
+    Friend Const pn_d As Integer = Pin_name_type.d_pin
+    Friend Const pn_k As Integer = Pin_name_type.ck_pin
+    Friend Const pn_c As Integer = Pin_name_type.clr_pin
+    Friend Const pn_p As Integer = Pin_name_type.pre_pin
+    ' Indexes into Filter_Skip_SW and Filter_Enable (1 and 2 are used as literals).
+    Friend Const syn_f_permute As Integer = 0
+    Friend Const syn_f_primitive_remove_duplicates As Integer = 3
+    Friend Const syn_f_must_use_existing_part As Integer = 4
+    Friend Const syn_f_enforce_Expander_ckt_forbidden As Integer = 5
+    Friend Const syn_f_out_dedic_UTD As Integer = 6
+    Friend Const syn_f_DKCP_dependency As Integer = 7
+    Friend Const syn_f_OUT_dependency As Integer = 8
+    Friend Const syn_f_OUT_faninout_violation As Integer = 9
+
 End Module

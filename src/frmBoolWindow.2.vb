@@ -307,7 +307,7 @@ Partial Friend Class frmBoolWindow
             RemoveHandler txtEquation.LinkClicked, AddressOf Link_Clicked
         Else
             cancel_closing_setting = True
-            Fall_thru_and_Terminate = True
+            spec.Fall_thru_and_Terminate = True
         End If
 
         eventArgs.Cancel = cancel_closing_setting

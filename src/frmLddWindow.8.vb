@@ -2,6 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports SSolver.SubCommon
 Imports SSolver.SubMain
+Imports VB = Microsoft.VisualBasic
 
 Partial Friend Class frmLddWindow
     Inherits System.Windows.Forms.Form
@@ -183,7 +184,7 @@ Go2:
         IO_VECTOR_LOOP_in_process = False
         ' The comment block is everything before the first section keyword, less two more
         ' characters.
-        spec_COMMENTS = Left(spec.in_str, inx_comments_end_out - 2)
+        spec_COMMENTS = VB.Left(spec.in_str, inx_comments_end_out - 2)
 
         'Build the Parts_array
         spec_PARTS = Trim(spec_PARTS)
@@ -193,10 +194,10 @@ Go2:
         ' leaves "AND2 OR2" and sets Output_conn_name to "Z".
         out_pos = InStrRev(spec_PARTS, " ")
         If LCase(Mid(spec_PARTS, out_pos + 1)) = "output" Then
-            spec_PARTS = Trim(Left(spec_PARTS, out_pos))
+            spec_PARTS = Trim(VB.Left(spec_PARTS, out_pos))
         ElseIf LCase(Mid(spec_PARTS, out_pos + 1, 5)) = "conn_" Then
             spec.Output_conn_name = Mid(spec_PARTS, out_pos + 6)
-            spec_PARTS = Trim(Left(spec_PARTS, out_pos))
+            spec_PARTS = Trim(VB.Left(spec_PARTS, out_pos))
         End If
         spec_PARTS_array = Split(spec_PARTS, " ")
 
@@ -241,7 +242,7 @@ Go2:
                             net_inx += 1
                         Next k
                         'if part_qty > 1 then input names for last part in quantity section seperated by single space
-                        spec_PART_NETLIST_array(i).Netlist = Left(spec_PART_NETLIST_array(i).Netlist, Len(spec_PART_NETLIST_array(i).Netlist) - 1) & " "
+                        spec_PART_NETLIST_array(i).Netlist = VB.Left(spec_PART_NETLIST_array(i).Netlist, Len(spec_PART_NETLIST_array(i).Netlist) - 1) & " "
                     Next j
                     ' Strips the space left after the last group.
                     spec_PART_NETLIST_array(i).Netlist = RTrim(spec_PART_NETLIST_array(i).Netlist)
@@ -267,7 +268,7 @@ Go2:
         spec_IN_OUT_SIGNALS_names_array = Split(spec_IN_OUT_SIGNALS, " ")
 
         'produce a Input and Output signal array named spec_IN_OUT_SIGNALS_vector_array
-        spec_IN_OUT_SIGNALS_vector = Left(spec_IN_OUT_SIGNALS_vector, Len(spec_IN_OUT_SIGNALS_vector) - 1)
+        spec_IN_OUT_SIGNALS_vector = VB.Left(spec_IN_OUT_SIGNALS_vector, Len(spec_IN_OUT_SIGNALS_vector) - 1)
         spec_IN_OUT_SIGNALS_vector_array = Split(spec_IN_OUT_SIGNALS_vector, ";")
 
         'Produce a Input_Name array named spec_IN_OUT_SIGNALS_vector_array

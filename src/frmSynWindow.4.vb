@@ -31,7 +31,7 @@ Partial Friend Class frmSynWindow
         lblDecimal.Left = lblProbe.Left + lblProbe.Width - 4
 
         ' Sizes the shared working arrays for the SYN tool before any spec is loaded or run.
-        Call ReDim_Arrays(apptool.SYN)
+        Call spec.ReDim_Arrays(apptool.SYN)
 
         txtEquation.AllowDrop = True
         Call mnuZoomNormal_Click(Me, Nothing)
@@ -153,7 +153,7 @@ Partial Friend Class frmSynWindow
         Margins_NoInch = New System.Drawing.Printing.Margins(50, 50, 50, 50)
         PrintDocument1.DefaultPageSettings.Margins = Margins_NoInch
 
-        Current_Result = Logic_result.result_tbd
+        spec.Current_Result = Logic_result.result_tbd
 
         Dim programList() As String = {"Boolean Minimizer", "Logic Designer - Draw", "Logic Simulator", "Permutation Generator", "Random Generator"}
         ComboBox1.Items.AddRange(programList)
@@ -319,7 +319,7 @@ Partial Friend Class frmSynWindow
             ' When cmdDoIt is disabled, this handler always cancels the close and only sets
             ' Fall_thru_and_Terminate to True.
             Retry_Unload = True
-            Fall_thru_and_Terminate = True
+            spec.Fall_thru_and_Terminate = True
         End If
 
         eventArgs.Cancel = Retry_Unload
@@ -503,7 +503,7 @@ Partial Friend Class frmSynWindow
         TxtResultText_is_not_Empty = False
         SaveToolStripButton.Enabled = False
         mnuSave.Enabled = False
-        Current_Result = Logic_result.result_tbd
+        spec.Current_Result = Logic_result.result_tbd
         mnuSaveOutput.Enabled = False
         mnuPrintOutput.Enabled = False
 
@@ -816,7 +816,7 @@ cancel_save_output:
     ''' </summary>
     Private Sub HW_SW_ReRun()
         Str_Config(59) = CStr(HW_Mode)
-        If Glitches_allowed_SW And OUT_Glitch_allowed_SW Then
+        If spec.Glitches_allowed_SW And spec.OUT_Glitch_allowed_SW Then
             Call Result_Redraw()
         Else
             ' The rerun happens only when results are already showing, so switching modes on an

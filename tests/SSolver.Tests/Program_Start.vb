@@ -1,0 +1,68 @@
+Imports System.Diagnostics
+
+''' <summary>
+''' Runs the built program from its own start (FormStartup, then SS_Main) in a copy of the shipped
+''' program folder, the way start.sh does.
+''' </summary>
+Friend Module Program_Start
+    Friend ReadOnly Repo_root As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", ".."))
+
+    ''' <summary>Copies SSolver/bin into a new folder and returns the install path above it.</summary>
+    Friend Function New_Install() As String
+        Dim install As String = Path.Combine(Path.GetTempPath(), "ssolver_test_" & Guid.NewGuid().ToString("N"))
+        Copy_Folder(Path.Combine(Repo_root, "SSolver", "bin"), Path.Combine(install, "SSolver", "bin"))
+        Return install
+    End Function
+
+    Private Sub Copy_Folder(from_dir As String, to_dir As String)
+        Directory.CreateDirectory(to_dir)
+        For Each f As String In Directory.GetFiles(from_dir)
+            File.Copy(f, Path.Combine(to_dir, Path.GetFileName(f)))
+        Next
+        For Each d As String In Directory.GetDirectories(from_dir)
+            Copy_Folder(d, Path.Combine(to_dir, Path.GetFileName(d)))
+        Next
+    End Sub
+
+    ''' <summary>Starts SSolver.exe with its registry, backslash paths and font set as start.sh sets them.</summary>
+    Friend Function Start(install As String, args As String) As Process
+        Dim home As String = Path.Combine(install, "home")
+        Dim reg As String = Path.Combine(home, ".mono", "registry", "CurrentUser", "software", "lantetro", "ssolver")
+        Directory.CreateDirectory(reg)
+        File.WriteAllText(Path.Combine(reg, "values.xml"), "<values><value name=""InstallPath"" type=""string"">" & install & "</value></values>")
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SSolver.exe") & """ " & args)
+        psi.UseShellExecute = False
+        psi.EnvironmentVariables("HOME") = home
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        psi.EnvironmentVariables("FONTCONFIG_FILE") = Path.Combine(Repo_root, "stubs", "fonts.conf")
+        Return Process.Start(psi)
+    End Function
+
+    ''' <summary>Runs a batch job ("sim FILE" / "syn FILE") and returns Temp\SYN_Out.txt.</summary>
+    Friend Function Run_Batch(mode As String, spec_text As String) As String
+        Dim install As String = New_Install()
+        Dim spec_file As String = Path.Combine(install, "spec.txt")
+        File.WriteAllText(spec_file, spec_text)
+        Using p As Process = Start(install, mode & " " & spec_file)
+            If Not p.WaitForExit(120000) Then p.Kill() : Throw New TimeoutException(mode & " run did not end")
+        End Using
+        Return File.ReadAllText(Path.Combine(install, "SSolver", "bin", "Temp", "SYN_Out.txt"))
+    End Function
+
+    ''' <summary>Waits for a top-level window with exactly this title (xdotool) and returns its id.</summary>
+    Friend Function Wait_For_Window(title As String, seconds As Integer) As String
+        Dim until As Date = Now.AddSeconds(seconds)
+        Do
+            Dim psi As New ProcessStartInfo("xdotool", "search --name ""^" & title & "$""")
+            psi.UseShellExecute = False
+            psi.RedirectStandardOutput = True
+            Using x As Process = Process.Start(psi)
+                Dim ids As String = x.StandardOutput.ReadToEnd().Trim()
+                x.WaitForExit()
+                If ids <> "" Then Return ids.Split(ControlChars.Lf)(0)
+            End Using
+            Threading.Thread.Sleep(500)
+        Loop While Now < until
+        Return ""
+    End Function
+End Module

@@ -212,11 +212,13 @@ Module e_h
     Friend Const pn_k As Integer = Pin_name_type.ck_pin
     Friend Const pn_c As Integer = Pin_name_type.clr_pin
     Friend Const pn_p As Integer = Pin_name_type.pre_pin
-    ' Indexes into Filter_Skip_SW and Filter_Enable (1 and 2 are used as literals).
-    Friend Const syn_f_permute As Integer = 0
+    ' Indexes into Filter_Skip_SW and Filter_Enable (1 and 2 are used as literals). Filter_Enable(0)
+    ' guards Parts_list_permutation_OK (SYNTHESIZE_DESIGN); of the enables Initialize_Arrays sets
+    ' before it, only this one is on for every kind of circuit.
+    Friend Const syn_f_enforce_Expander_ckt_forbidden As Integer = 0
     Friend Const syn_f_primitive_remove_duplicates As Integer = 3
     Friend Const syn_f_must_use_existing_part As Integer = 4
-    Friend Const syn_f_enforce_Expander_ckt_forbidden As Integer = 5
+    Friend Const syn_f_permute As Integer = 5
     Friend Const syn_f_out_dedic_UTD As Integer = 6
     Friend Const syn_f_DKCP_dependency As Integer = 7
     Friend Const syn_f_OUT_dependency As Integer = 8

@@ -117,6 +117,7 @@ Module SYN_Main
             spec.Parts_list_Initial_SYN_Header(i) = spec.Parts_list_Initial(i)
         Next
 
+        is_Assign_IPR(Output_pin, SYN_Globals_h.SignalClass.Combinatorial, e_h.Logic_Primitive_type.OUT_pin, duplicate_part_NO, perm_none, 1, 1, 0, 0, False, e_h.Pin_name_type.tbd_pin, spec.OUT_sig, 0, part_number_bit_NONE)
         Search_Parts_lists(spec, buff, QPC1)
         Print_Search_Summary(spec, buff)
         Exit Sub

@@ -81,6 +81,8 @@ Module SYN_Main
         ' A NETLIST section (or a replay of stored solutions) is simulated section by section
         ' as SIM does; otherwise the circuit is searched for.
         If spec.NETLIST_SECTION_found Or Replay Then
+            ' A spec's own netlist is checked and reported as the simulator does.
+            spec.NETLIST_Section_SIM = Not Replay
             spec.NETLIST_Section_SIM_or_SYN_rerun = True
             spec.NETLIST_Section_SIM_or_SYN_rerun_or_Filter_netlist = True
         End If

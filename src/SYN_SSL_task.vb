@@ -15,7 +15,6 @@ Module SYN_SSL_task
             If SSL_base_list_copy(row, SrcPrt) = 0 Then Exit Sub
 			If row = 1 Or SSL_base_list_copy(row, SrcPrt) > perm_number_ssl(row - 1) Then  'This assures that perm_number_ssl is assigned in ascending order.
 				perm_number_ssl(row) = SSL_base_list_copy(row, SrcPrt)
-                ' The last row runs Visit_circuit for its first acceptable value only, then exits.
                 If row < Inverter_count_totl Then
                     Visit_SSL(spec, buff, QPC1, row + 1)
                 Else
@@ -36,7 +35,6 @@ Module SYN_SSL_task
                     Next sink
 
                     Visit_circuit(spec, buff, QPC1, 0)
-                        Exit Sub
                     End If
                 End If
         Next SrcPrt

@@ -241,7 +241,9 @@ Error_Handler:
         Else
             SYN_Put_fn.sy_put_line_mgr(buff, " No circuit solution found - furthest output match is at tic " & spec.Tic_furthest & " (of " & spec.Out_vector_length & " tics total)")
         End If
-        If ESC_key Then SYN_Put_fn.sy_put_line_mgr(buff, " Search stopped by the Esc key")
+        If ESC_key Or spec.Fall_thru_and_Terminate And Not Solution_Q_is_full And Not (spec.Solution_FIRST_SW And Circuit_solutions_count > 0) Then
+            SYN_Put_fn.sy_put_line_mgr(buff, " Search stopped before its end")
+        End If
     End Sub
 
     ''' <summary>

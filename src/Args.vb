@@ -174,7 +174,7 @@ Module Args
                 If Left(ch_arg, 1) = "?" Then
                     MsgBox(SW_dev_Help_2, , SW_dev_Title)
                     Err.Raise(2100)
-                ElseIf (Left(ch_arg, 1) = "/") Then
+                ElseIf (Left(ch_arg, 1) = "/") And Len(Dir(ch_arg)) = 0 Then
                     If Len(ch_arg) > 1 Then CHECK_SWITCHES_SLASH(spec, ch_arg)
                 ElseIf (Left(ch_arg, 1) = "-") Then
                     If Len(ch_arg) > 1 Then

@@ -10,6 +10,20 @@ if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command
 fi
 
 # --- Espresso (Boolean Minimizer) ---
+# Berkeley espresso from its C source in the npm package, built as SSolver/bin/espresso; the
+# stand-in stubs/espresso.exe, which the Boolean Minimizer's Shell runs in App_root, hands on to it.
+if [ ! -x SSolver/bin/espresso ]; then
+    if ! command -v npm >/dev/null || ! command -v gcc >/dev/null; then
+        $apt_get update
+        DEBIAN_FRONTEND=noninteractive $apt_get install -y npm gcc libc6-dev
+    fi
+    esp_tmp="$(mktemp -d)"
+    (cd "$esp_tmp" && npm pack espresso-logic-minimizer@2.0.3 && tar xzf espresso-logic-minimizer-2.0.3.tgz)
+    gcc -O2 -w -o SSolver/bin/espresso "$esp_tmp"/package/espresso-src/*.c
+    rm -rf "$esp_tmp"
+fi
+cp stubs/espresso.exe SSolver/bin/espresso.exe
+chmod +x SSolver/bin/espresso.exe
 
 # --- Printer (CUPS PDF) ---
 

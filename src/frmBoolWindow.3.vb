@@ -421,7 +421,7 @@ ErrorHandler:
         Dim reset_eqn_num As Integer = 1
         Dim subtitle As String = ""
         Dim programmed_min As min_option = min_option.NOT_SPECD
-        Dim spec As New SpecRecord
+        spec = New SpecRecord
         Dim buf_rec As BufferRecord
         buf_rec = New BufferRecord
         buf_rec.Construct_StringBuilders(apptool.BEQ)

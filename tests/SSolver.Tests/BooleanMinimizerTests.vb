@@ -1,0 +1,97 @@
+Imports System.Reflection
+
+''' <summary>
+''' Boolean Minimizer: the Go job (cmdDoIt) with its output options, run in this process on a copy
+''' of the shipped program folder, with espresso.exe there as the build step put it.
+''' </summary>
+Public Class BooleanMinimizerTests
+    Private Shared ReadOnly Go_lock As New Object
+
+    ''' <summary>Sets what SS_Main sets for the window (paths under a new install), fills the input
+    ''' and the options of the Boolean window and presses Go; returns Temp\BEQ_Out.txt.</summary>
+    Friend Shared Function Go(input As String, ParamArray options() As String) As String
+        SyncLock Go_lock
+            Dim bin As String = Path.Combine(New_Install(), "SSolver", "bin")
+            Directory.CreateDirectory(Path.Combine(bin, "Temp"))
+            App_root = bin
+            Initialize_Constant_Arrays()
+            QueryPerformanceFrequency(QPC_Freq)
+            BEQ_Output_File_PathName = Path.Combine(bin, "Temp", "BEQ_Out.txt")
+            Espresso_Input_File_PathName = Path.Combine(bin, "Temp", "Espr_Inp.txt")
+            Espresso_Output_File_PathName = Path.Combine(bin, "Temp", "Espr_Out.txt")
+            Dim f As frmBoolWindow = SSolver.My.MyProject.Forms.frmBoolWindow
+            f.txtEquation.Text = input
+            f.txtEquation.SelectionLength = 0
+            For Each cb As CheckBox In {f.cbInComments, f.cbInputEqn, f.cbMinimize, f.cbInvert, f.cbTruthTable, f.cbTruthTablePLA, f.cbSynTable, f.cbSortNames, f.cbAlign}
+                cb.Checked = Array.IndexOf(options, cb.Text.Replace("&&", "&")) >= 0
+            Next
+            f.txtOutFormat.Text = "0"
+            For Each o As String In options
+                If o.StartsWith("format ") Then f.txtOutFormat.Text = o.Substring(7)
+            Next
+            GetType(frmBoolWindow).GetMethod("cmdDoIt_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.cmdDoIt, EventArgs.Empty})
+            Return File.ReadAllText(BEQ_Output_File_PathName)
+        End SyncLock
+    End Function
+
+    <Fact>
+    Public Sub Go_minimizes_the_template()
+        Dim result As String = Go(vbCrLf & "' design comments" & vbCrLf & vbCrLf & " F = A or B;" & vbCrLf & vbCrLf & " A B : F" & vbCrLf & " 0 x   0" & vbCrLf & " x 0   0" & vbCrLf & " 1 1   1;",
+                                  "Comment Lines", "Input Eqn / TT", "Minimize")
+        Assert.Contains("COMMENTS INPUT-EQN/TT MINIMIZE", result)
+        Assert.Contains("' design comments", result)
+        Assert.Contains("        F = A or B;", result)
+        Assert.Contains("        F = A and B;", result)
+        Assert.Contains(" (2) Boolean equations processed", result)
+    End Sub
+
+    <Fact>
+    Public Sub Equations_terse_equations_and_assignments_are_parsed()
+        Dim result As String = Go("f = a b' + c." & vbCrLf & "/G = A & B;" & vbCrLf & "q := a | b & !c;" & vbCrLf & "Z = (A nand B) xor C;",
+                                  "Minimize", "Sort Terms", "format 2")
+        Assert.Contains("f = a & !b # c;", result)
+        Assert.Contains("!G = A & B;", result)
+        Assert.Contains("q:= a # b & !c;", result)
+        Assert.Contains("Z = A & B & C # !A & !C # !B & !C;", result)
+    End Sub
+
+    <Fact>
+    Public Sub Truth_table_with_two_outputs_notes_redundant_and_unspecified_rows()
+        Dim result As String = Go(" A B : S C" & vbCrLf & " 0 1   1 0" & vbCrLf & " 1 0   1 0" & vbCrLf & " 0 1   1 0" & vbCrLf & " 1 1   0 1;", "Minimize")
+        Assert.Contains("S = not A and B or A and not B;", result)
+        Assert.Contains("C = A and B;", result)
+        Assert.Contains("* Input truth table row is redundant with one or more previous rows at line 4", result)
+        Assert.Contains("* 1 unspecified truth table row", result)
+    End Sub
+
+    <Fact>
+    Public Sub Conflicting_truth_table_rows_are_reported()
+        Dim result As String = Go(" A B : F" & vbCrLf & " 1 1   0" & vbCrLf & " 0 0   1" & vbCrLf & " 1 x   1;", "Minimize")
+        Assert.Contains("* - Line 2 in the Input Truth Table conflicts with ""1x 1"" at line 4", result)
+        Assert.Contains(" (0) Boolean equations processed", result)
+    End Sub
+
+    <Fact>
+    Public Sub Invert_minimizes_the_complement()
+        Dim result As String = Go("Y = not A and B or A and not C;", "Minimize", "Invert & Minimize", "format 1")
+        Assert.Contains(" Y = /A*B + A*/C;", result)
+        Assert.Contains("/Y = /A*/B + A*C;", result)
+    End Sub
+
+    <Theory>
+    <InlineData("0", "    Z = A and not B or C and D or not A and B and not D;")>
+    <InlineData("1", " Z = A*/B + C*D + /A*B*/D;")>
+    <InlineData("2", " Z = A & !B # C & D # !A & B & !D;")>
+    <InlineData("3", " Z =  A && !B" & vbCrLf & "      ||  C &&  D" & vbCrLf & "      || !A &&  B && !D;")>
+    Public Sub Each_operator_format_writes_its_operators(format As String, expected As String)
+        Dim options As String() = {"Minimize", "format " & format}
+        If format = "3" Then options = {"Minimize", "format 3", "Align Minterms"}
+        Assert.Contains(expected, Go("Z = (A and not B) or (C and D) or (not A and B and not D);", options))
+    End Sub
+
+    <Fact>
+    Public Sub Missing_semicolon_gets_its_error_line()
+        Dim result As String = Go("F = A or B;" & vbCrLf & vbCrLf & "G = A nand (B xor C)" & vbCrLf, "Minimize")
+        Assert.Contains(" * missing "";"" at end of equation at line 3", result)
+    End Sub
+End Class

@@ -2,36 +2,35 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Boolean Minimizer: the Go job (cmdDoIt) with its output options, run in this process on a copy
-''' of the shipped program folder, with espresso.exe there as the build step put it.
+''' of the shipped program folder, with espresso.exe there as the build step put it. The paths are
+''' set with "/" because the test host runs without MONO_IOMAP; the collection keeps other tests
+''' that set the program's globals from running at the same time.
 ''' </summary>
+<Collection("SSolver globals")>
 Public Class BooleanMinimizerTests
-    Private Shared ReadOnly Go_lock As New Object
-
     ''' <summary>Sets what SS_Main sets for the window (paths under a new install), fills the input
     ''' and the options of the Boolean window and presses Go; returns Temp\BEQ_Out.txt.</summary>
     Friend Shared Function Go(input As String, ParamArray options() As String) As String
-        SyncLock Go_lock
-            Dim bin As String = Path.Combine(New_Install(), "SSolver", "bin")
-            Directory.CreateDirectory(Path.Combine(bin, "Temp"))
-            App_root = bin
-            Initialize_Constant_Arrays()
-            QueryPerformanceFrequency(QPC_Freq)
-            BEQ_Output_File_PathName = Path.Combine(bin, "Temp", "BEQ_Out.txt")
-            Espresso_Input_File_PathName = Path.Combine(bin, "Temp", "Espr_Inp.txt")
-            Espresso_Output_File_PathName = Path.Combine(bin, "Temp", "Espr_Out.txt")
-            Dim f As frmBoolWindow = SSolver.My.MyProject.Forms.frmBoolWindow
-            f.txtEquation.Text = input
-            f.txtEquation.SelectionLength = 0
-            For Each cb As CheckBox In {f.cbInComments, f.cbInputEqn, f.cbMinimize, f.cbInvert, f.cbTruthTable, f.cbTruthTablePLA, f.cbSynTable, f.cbSortNames, f.cbAlign}
-                cb.Checked = Array.IndexOf(options, cb.Text.Replace("&&", "&")) >= 0
-            Next
-            f.txtOutFormat.Text = "0"
-            For Each o As String In options
-                If o.StartsWith("format ") Then f.txtOutFormat.Text = o.Substring(7)
-            Next
-            GetType(frmBoolWindow).GetMethod("cmdDoIt_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.cmdDoIt, EventArgs.Empty})
-            Return File.ReadAllText(BEQ_Output_File_PathName)
-        End SyncLock
+        Dim bin As String = Path.Combine(New_Install(), "SSolver", "bin")
+        Directory.CreateDirectory(Path.Combine(bin, "Temp"))
+        App_root = bin
+        Initialize_Constant_Arrays()
+        QueryPerformanceFrequency(QPC_Freq)
+        BEQ_Output_File_PathName = Path.Combine(bin, "Temp", "BEQ_Out.txt")
+        Espresso_Input_File_PathName = Path.Combine(bin, "Temp", "Espr_Inp.txt")
+        Espresso_Output_File_PathName = Path.Combine(bin, "Temp", "Espr_Out.txt")
+        Dim f As frmBoolWindow = SSolver.My.MyProject.Forms.frmBoolWindow
+        f.txtEquation.Text = input
+        f.txtEquation.SelectionLength = 0
+        For Each cb As CheckBox In {f.cbInComments, f.cbInputEqn, f.cbMinimize, f.cbInvert, f.cbTruthTable, f.cbTruthTablePLA, f.cbSynTable, f.cbSortNames, f.cbAlign}
+            cb.Checked = Array.IndexOf(options, cb.Text.Replace("&&", "&")) >= 0
+        Next
+        f.txtOutFormat.Text = "0"
+        For Each o As String In options
+            If o.StartsWith("format ") Then f.txtOutFormat.Text = o.Substring(7)
+        Next
+        GetType(frmBoolWindow).GetMethod("cmdDoIt_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.cmdDoIt, EventArgs.Empty})
+        Return File.ReadAllText(BEQ_Output_File_PathName)
     End Function
 
     <Fact>

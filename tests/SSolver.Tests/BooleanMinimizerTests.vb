@@ -93,4 +93,20 @@ Public Class BooleanMinimizerTests
         Dim result As String = Go("F = A or B;" & vbCrLf & vbCrLf & "G = A nand (B xor C)" & vbCrLf, "Minimize")
         Assert.Contains(" * missing "";"" at end of equation at line 3", result)
     End Sub
+
+    <Fact>
+    Public Sub Closing_the_window_during_a_run_stops_it()
+        Dim input As New System.Text.StringBuilder
+        For i As Integer = 1 To 300
+            input.AppendLine("Z" & i & " = A and B and not C or D and E or F and G;")
+        Next
+        Dim f As frmBoolWindow = SSolver.My.MyProject.Forms.frmBoolWindow
+        Dim close_later As New Timer With {.Interval = 1000}
+        AddHandler close_later.Tick, Sub()
+                                         close_later.Stop()
+                                         GetType(frmBoolWindow).GetMethod("frmBoolWindow_FormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, New FormClosingEventArgs(CloseReason.UserClosing, False)})
+                                     End Sub
+        close_later.Start()
+        Assert.DoesNotContain(" (300) Boolean equations processed", Go(input.ToString, "Minimize"))
+    End Sub
 End Class

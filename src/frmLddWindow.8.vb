@@ -429,10 +429,12 @@ ErrorHandler:
         End If
         ' The header lists the date, file name, numbered inputs, output connector name and compare
         ' signals from the last Scan_spec_Section_Data run. The plot text follows it.
-        txtEquation.Text = Format(Today, "") & "   " & Rqmts_Spec_File_Name & vbCrLf & vbCrLf _
+        ' Lines end in a bare line feed, as a Windows RichTextBox stores them; the part number
+        ' searches look for the line feed after the number.
+        txtEquation.Text = Replace(Format(Today, "") & "   " & Rqmts_Spec_File_Name & vbCrLf & vbCrLf _
                           & "Input Signals: " & spec_IN_SIGNALS_numbered & vbCrLf & "Output Signal: " & spec.Output_conn_name _
                           & vbCrLf & "Compare Word" & s_null(spec.Output_Compare_name_count) & ": " & spec_COMPARE_SIGNALS & vbCrLf _
-                          & My_BufferRecord.StrBuf_All.ToString()
+                          & My_BufferRecord.StrBuf_All.ToString(), vbCrLf, vbLf)
 
         'Update Digital Simulation window if open
         If frmLDDSimWindow.Visible = True Then

@@ -188,4 +188,124 @@ Public Class LogicDesignerTests
         Has("NETLIST 1,2 3 4")
         Assert.Equal({"Delete Part 4 ?"}, Msgs)
     End Sub
+
+    <Fact>
+    Public Sub Input_signals_are_added_renamed_deleted_and_the_comparison_word_edited()
+        Load_Design(AND3_DESIGN)
+        Answer_Signals("C")
+        Signals_Command("Add")
+        ' the new input is number 3, so the and gate's output moves from 3 to 4
+        Has("NETLIST 1,2 4")
+        Has("C 00000000;")
+        Answer_Signals("A" & vbLf & "Bee" & vbLf & "C" & vbLf & "Z")
+        Signals_Command("Rename")
+        Has("Bee 00110011;")
+        Has("conn_Z")
+        ' deleting input A: the gate's input 1 gets its idle level, the rest move down by one
+        Answer_Signals("Bee" & vbLf & "C")
+        Signals_Command("Delete")
+        Has("NETLIST H,1 3")
+        Assert.DoesNotContain("A 01010101;", Spec())
+        Answer_Signals("CMP(0:1)" & vbLf & "CMP(2:3)")
+        Signals_Command("Comparison Word Edit")
+        Has("CMP(0:1) 00010001;")
+        Has("CMP(2:3) 00000000;")
+        Assert.Empty(Msgs)
+    End Sub
+
+    <Fact>
+    Public Sub Rom_data_comments_and_the_design_file_viewer()
+        Load_Design(AND3_DESIGN)
+        W.mnuViewDesignFile.PerformClick()
+        Assert.True(MyProject.Forms.frmLddViewSpec.Visible)
+        Add_Part("read-only memory", "1")
+        Has("rom_0101")
+        ' the open viewer follows the edit
+        Assert.Equal(Spec(), MyProject.Forms.frmLddViewSpec.txtView.Text)
+        Select_Output("4")
+        Answer(Of frmRomInputData)(Sub(f) f.ButtonData.PerformClick())
+        Answer_Signals("01X1")
+        Press(Keys.Space)
+        Has("rom_01X1")
+        Answer(Of frmLddComments)(Sub(f)
+                                      f.txtComments.Text = "demo" & vbLf & "# kept"
+                                      f.ButtonOK.PerformClick()
+                                  End Sub)
+        W.mnuComments.PerformClick()
+        Assert.StartsWith("' demo" & vbCrLf & "# kept" & vbCrLf & "OPTIONS", Spec())
+        Assert.Empty(Msgs)
+    End Sub
+
+    Const AND3_FROM_PARTS As String = "' Y = A & B & C from two 2-input ands" & vbCrLf & "OPTIONS" & vbCrLf & "PARTS and=2 conn_Y" & vbCrLf &
+        "NETLIST 1,2 4,3 5" & vbCrLf & "IN_OUT_SIGNALS" & vbCrLf & "A 01010101;" & vbCrLf & "B 00110011;" & vbCrLf & "C 00001111;" & vbCrLf &
+        "Y_cmp 00000001;" & vbCrLf & "END_OF_SPEC"
+
+    Private Shared Sub Click(f As Form, handler As String)
+        f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub Simulate_with_its_output_options_waveform_editor_and_options()
+        Load_Design(AND3_FROM_PARTS)
+        W.cmdDoIt.PerformClick()
+        Dim sim As frmLDDSimWindow = MyProject.Forms.frmLDDSimWindow
+        Assert.True(sim.Visible)
+        sim.optWave1.Checked = True
+        sim.cbBooleanEqn.Checked = True
+        sim.cbNetlist.Checked = True
+        sim.cbLogicCircuit.Checked = True
+        Dim r As String = sim.txtResult.Text
+        Assert.Contains("Y = (C and (A and B));", r)
+        Assert.Contains("NETLIST 1,2  4,3  5", r)
+        Assert.Contains("│and│5   5 >> Y", r)
+        Assert.Contains("Y      0000h001;  output bits", r)
+        Assert.Contains("Circuit Output meets the Input specification", r)
+        ' the waveform editor: C rises one tic later, the new vectors go back to the design and
+        ' the open simulation follows
+        Answer(Of frmLddSimWaveforms)(Sub(f)
+                                          f.txtWaveform.Text = "01010101" & vbLf & "00110011" & vbLf & "00000111" & vbLf & "00000001" & vbLf
+                                          f.ButtonOK.PerformClick()
+                                      End Sub)
+        Click(sim, "lblWaveform_Click")
+        Has("C 00000111;")
+        Assert.Contains("C      00000111;", sim.txtResult.Text)
+        Answer(Of frmLddSimOptions)(Sub(f)
+                                        f.cbNoGlitch.Checked = True
+                                        f.ButtonOK.PerformClick()
+                                    End Sub)
+        Click(sim, "lblOptions_Click")
+        Has("OPTIONS NO_GLIT" & vbCrLf)
+        Assert.Empty(Msgs)
+    End Sub
+
+    <Fact>
+    Public Sub A_macro_block_is_named_added_to_the_library_and_placed()
+        Load_Design(AND3_FROM_PARTS)
+        Run("lblBlock_Click", W.lblBlock, EventArgs.Empty)
+        Assert.Contains("│ Block │", W.txtEquation.Text)
+        Answer_Signals("And3blk")
+        Signals_Command("Block Name")
+        Answer_Signals("X" & vbLf & "Y" & vbLf & "Z")
+        Signals_Command("Rename Inputs")
+        Assert.Contains("│X       Y│", W.txtEquation.Text)
+        Assert.Contains("│ And3blk │", W.txtEquation.Text)
+        Run("lblAddToLibrary_Click", W.lblAddToLibrary, EventArgs.Empty)
+        Dim lib_file As String = App_root & "\Macros\And3blk.txt"
+        Assert.Equal({"1", "And3blk", "X Y Z", "Y", "3", "1", "and and", "I1,I2 1,I3 2"}, File.ReadAllLines(lib_file))
+        Assert.Contains("And3blk", W.PartsListBox.Items.Cast(Of String)())
+        Run("lblSchematic_Click", W.lblSchematic, EventArgs.Empty)
+        Load_Design(AND3_DESIGN)
+        Add_Part("And3blk", "1")
+        Has("PARTS and And3blk conn_Y")
+        Select_Output("5")
+        Answer_Signals("A" & vbLf & "B" & vbLf & "3")
+        Press(Keys.Space)
+        Select_Output(">>")
+        Answer_Signals("5")
+        Press(Keys.Space)
+        W.cmdDoIt.PerformClick()
+        Has("NETLIST 1,2 1,2,3 5")
+        Assert.Contains("Y          00010001;  output bits", MyProject.Forms.frmLDDSimWindow.txtResult.Text)
+        Assert.Empty(Msgs)
+    End Sub
 End Class

@@ -44,10 +44,9 @@ Module Ldd_Main
         For e = 0 To UBound(parts_array)
             dash = InStr(parts_array(e), "=")
             If dash >= 1 Then  'found, so instance count   not 0 based
-                ' Only the one character after "=" is read as the count, so counts run from 0 to
-                ' 9. "x=12" yields one copy. "x=0" drops the part, because the loop below never
-                ' runs.
-                cnt = CInt(Mid(parts_array(e), dash + 1, 1))
+                ' All digits after "=" are the count, as Part_param reads them: "x=12" yields
+                ' twelve copies. "x=0" drops the part, because the loop below never runs.
+                cnt = CInt(Mid(parts_array(e), dash + 1))
                 For r = 1 To cnt  ' not 0 based
                     exp_pts &= Left(parts_array(e), dash - 1) & " "
                 Next r

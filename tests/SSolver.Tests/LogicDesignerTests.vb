@@ -308,4 +308,37 @@ Public Class LogicDesignerTests
         Assert.Contains("Y          00010001;  output bits", MyProject.Forms.frmLDDSimWindow.txtResult.Text)
         Assert.Empty(Msgs)
     End Sub
+
+    <Fact>
+    Public Sub Part_names_and_quantities_are_parsed()
+        Assert.Equal("12", Part_param("nand3=12", "part_qty"))
+        Assert.Equal("3", Part_param("nand3=12", "part_inputs"))
+        Assert.Equal("nand", Part_param("nand3=12", "part_name"))
+        Assert.Equal("rom", Part_param("rom_01x", "part_name"))
+        Assert.Equal("inv inv inv and2", Expand_Parts("inv=3 and2"))
+        Assert.Equal(12, Expand_Parts("and=12").Split(" "c).Length)
+    End Sub
+
+    <Fact>
+    Public Sub Deleting_one_of_several_parts_renumbers_the_netlist()
+        ' and=3 are parts 3, 4, 5; the output pin takes 5 and the second and takes 3
+        Load_Design(AND3_DESIGN.Replace("PARTS and conn_Y", "PARTS and=3 conn_Y").Replace("NETLIST 1,2 3", "NETLIST 1,2 3,1 2,2 5"))
+        Msg_Answers.Enqueue(DialogResult.Yes)
+        Select_Output("3")
+        W.DeletePartToolStripMenuItem.PerformClick()
+        ' the deleted part's load gets the and's idle level, its inputs go, 4 and 5 become 3 and 4
+        Has("PARTS and=2 conn_Y")
+        Has("NETLIST H,1 2,2 4")
+    End Sub
+
+    <Fact>
+    Public Sub Signal_names_are_checked()
+        Load_Design(AND3_DESIGN)
+        For Each bad As String In {New String("a"c, 33), "12", "Netlist", "a A", "D(0:1) d(1)"}
+            Dim names() As String = Split_String_to_Array(bad)
+            Assert.False(Run("Name_OK", bad, names), bad)
+        Next
+        Assert.True(Run("Name_OK", "A B(0:3) Y", Split_String_to_Array("A B(0:3) Y")))
+        Assert.Equal(5, Msgs.Count)
+    End Sub
 End Class

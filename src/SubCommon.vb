@@ -57,7 +57,7 @@ Module SubCommon
     ''' </summary>
     Friend Sub Link_Clicked(sender As Object, e As LinkClickedEventArgs)
         On Error GoTo Err1
-        System.Diagnostics.Process.Start(e.LinkText)
+        Shell_Open(e.LinkText)
         Exit Sub
 Err1:   MsgBox("Hyperlink Error: " & Err.Description)
     End Sub
@@ -234,24 +234,24 @@ NotOK:  Return False                ' expecting Ping error
     End Sub
 
     Friend Sub Open_Web_Home()
-        System.Diagnostics.Process.Start(http_ssl)
+        Shell_Open(http_ssl)
     End Sub
 
     Friend Sub Open_Web_Download()
         Dim http_download As String = http_ssl & "download.html"
-        System.Diagnostics.Process.Start(http_download)
+        Shell_Open(http_download)
     End Sub
 
     ''' <summary>
     ''' Maps an application code to its support page. An unrecognised code opens nothing.
     ''' </summary>
     Friend Sub Tech_support(app As String)
-        If app = "BEQ" Then System.Diagnostics.Process.Start(http_ssl & "support BEQ.html") : Exit Sub
-        If app = "LDD" Then System.Diagnostics.Process.Start(http_ssl & "support LDD.html") : Exit Sub
-        If app = "PERM" Then System.Diagnostics.Process.Start(http_ssl & "support PERM.html") : Exit Sub
-        If app = "RAND" Then System.Diagnostics.Process.Start(http_ssl & "support RAND.html") : Exit Sub
-        If app = "SIM" Then System.Diagnostics.Process.Start(http_ssl & "support SIM.html") : Exit Sub
-        If app = "SYN" Then System.Diagnostics.Process.Start(http_ssl & "support SYN.html")
+        If app = "BEQ" Then Shell_Open(http_ssl & "support BEQ.html") : Exit Sub
+        If app = "LDD" Then Shell_Open(http_ssl & "support LDD.html") : Exit Sub
+        If app = "PERM" Then Shell_Open(http_ssl & "support PERM.html") : Exit Sub
+        If app = "RAND" Then Shell_Open(http_ssl & "support RAND.html") : Exit Sub
+        If app = "SIM" Then Shell_Open(http_ssl & "support SIM.html") : Exit Sub
+        If app = "SYN" Then Shell_Open(http_ssl & "support SYN.html")
     End Sub
 
     ''' <summary>
@@ -262,9 +262,9 @@ NotOK:  Return False                ' expecting Ping error
     Friend Sub SS_Open_Help(file_name_web As String, file_path_local As String)
         On Error GoTo Err1
         If Str_Config(open_help_web) = "1" AndAlso Ping_OK() Then
-            System.Diagnostics.Process.Start(http_ssl & file_name_web)
+            Shell_Open(http_ssl & file_name_web)
         Else
-            System.Diagnostics.Process.Start(file_path_local)
+            Shell_Open(file_path_local)
         End If
         Exit Sub
 Err1:   MsgBox("Open HelpFile error: " & Err.Description)
@@ -279,7 +279,7 @@ Err1:   MsgBox("Open HelpFile error: " & Err.Description)
     End Sub
 
     Friend Sub Credits_SS()
-        System.Diagnostics.Process.Start(Credits_Help_PathName)
+        Shell_Open(Credits_Help_PathName)
     End Sub
 
     ''' <summary>

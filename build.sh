@@ -12,6 +12,20 @@ fi
 # --- Espresso (Boolean Minimizer) ---
 
 # --- Printer (CUPS PDF) ---
+# Page Setup, Print Preview and Print need a printer: Debian's CUPS with its PDF printer (prints go to ~/PDF/*.pdf).
+if [ "$(id -u)" = 0 ]; then as_root=""; else as_root="sudo"; fi
+if [ ! -x /usr/sbin/cupsd ] || [ ! -e /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd ]; then
+    $apt_get update
+    DEBIAN_FRONTEND=noninteractive $apt_get install -y cups printer-driver-cups-pdf
+fi
+if ! lpstat -r 2>/dev/null | grep -q "scheduler is running"; then
+    $as_root cupsd
+    for i in $(seq 1 20); do lpstat -r 2>/dev/null | grep -q "scheduler is running" && break; sleep 0.5; done
+fi
+if ! lpstat -d 2>/dev/null | grep -q ": PDF$"; then
+    $as_root lpadmin -p PDF -E -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd
+    $as_root lpadmin -d PDF
+fi
 
 dotnet build src/SSolver.vbproj
 xvfb-run -a dotnet test tests/SSolver.Tests/SSolver.Tests.vbproj

@@ -148,7 +148,12 @@ Public Class SynthesisTests
                                      End Sub
         close_later.Start()
         Dim watch As Stopwatch = Stopwatch.StartNew()
-        Dim result As String = Go("PARTS nand<9 inv=0" & vbCrLf & "IN_OUT_SIGNALS" & vbCrLf & " A 01010101;" & vbCrLf & " B 00110011;" & vbCrLf & " C 00001111;" & vbCrLf & " Y 01101001;" & vbCrLf)
+        Dim result As String
+        Try
+            result = Go("PARTS nand<9 inv=0" & vbCrLf & "IN_OUT_SIGNALS" & vbCrLf & " A 01010101;" & vbCrLf & " B 00110011;" & vbCrLf & " C 00001111;" & vbCrLf & " Y 01101001;" & vbCrLf)
+        Finally
+            close_later.Dispose()
+        End Try
         Assert.Contains(" Search stopped before its end", result)
         Assert.True(watch.ElapsedMilliseconds < 30000)
     End Sub

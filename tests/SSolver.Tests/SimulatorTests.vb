@@ -1,0 +1,72 @@
+''' <summary>
+''' Logic Simulator: the batch job "sim FILE", Go in the simulator window and the flip-flop rules.
+''' </summary>
+Public Class SimulatorTests
+    Private Const Majority_spec As String =
+        "PARTS    nand=3  nand3  output" & vbCrLf &
+        "NETLIST  1,2  2,3  1,3  4,5,6  7" & vbCrLf &
+        "IN_OUT_SIGNALS" & vbCrLf &
+        " A  01010101;" & vbCrLf &
+        " B  00110011;" & vbCrLf &
+        " C  00001111;" & vbCrLf &
+        " M  00010111;" & vbCrLf &
+        "END_OF_SPEC" & vbCrLf
+
+    <Fact>
+    Public Sub Batch_sim_writes_equation_circuit_waveforms_and_verdict()
+        Dim out As String = Run_Batch("sim", Majority_spec)
+        Assert.Contains("output = not (not (A and B) and not (B and C) and not (A and C));", out)
+        Assert.Contains("7 >> output", out)
+        Assert.Contains("nand_7", out)
+        Assert.Contains("Circuit Output meets the Input specification", out)
+    End Sub
+
+    ' dff_cp pins D, clock, -clr, -pre. Tics: rise takes D of the tic before (2, 6, 8, 14), a fall
+    ' holds (7), -clr at 4 clears, -pre at 9 presets, x at D taken by the rise of 12 gives x. The
+    ' comparison word expects 1 at tic 14 where the flip-flop gives 0.
+    <Fact>
+    Public Sub Flip_flop_takes_data_on_rising_edge_clear_preset_and_unknown()
+        Dim out As String = Run_Batch("sim",
+            "OPTIONS  WAVEFORM_1" & vbCrLf &
+            "PARTS    dff_cp  output" & vbCrLf &
+            "NETLIST  1,2,3,4  5" & vbCrLf &
+            "IN_OUT_SIGNALS" & vbCrLf &
+            " D   1101 1100 00xx 00;" & vbCrLf &
+            " C   0100 0101 0001 01;" & vbCrLf &
+            " R   1110 1111 1111 11;" & vbCrLf &
+            " S   1111 1111 0111 11;" & vbCrLf &
+            " Q   x110 0110 111x x1;" & vbCrLf &
+            "END_OF_SPEC" & vbCrLf)
+        Assert.Matches("output +[01x]1100110111xx0; +output bits", out)
+        Assert.Contains("Output mismatch at tic 14", out)
+    End Sub
+
+    <Fact>
+    Public Sub Go_in_the_simulator_window_shows_the_simulation()
+        App_root = Path.Combine(New_Install(), "SSolver", "bin")
+        Dim spec_file As String = Path.Combine(App_root, "majority.txt")
+        File.WriteAllText(spec_file, Majority_spec)
+        Command_Line_App = False
+        Initialize_Constant_Arrays()
+        Initialize_Symbol_Array()
+        ReDim Part_Info_Array(98)
+        Initialize_Constant_Arrays_Part_Info()
+        Initialize_LineDraw_codes()
+        Initialize_Scan_line_codes()
+        For i As Integer = 0 To 200
+            Str_Config(i) = ""
+        Next
+        For Each slot As String In {"32=False", "33=4", "35=344", "36=True", "37=False", "38=True", "39=True", "40=True",
+                                    "43=False", "163=0", "164=0", "165=900", "166=700"}
+            Str_Config(CInt(Split(slot, "=")(0))) = Split(slot, "=")(1)
+        Next
+        Str_Config(34) = spec_file
+        Using form As New frmSimWindow
+            form.Show()
+            form.cmdDoIt.PerformClick()
+            Assert.Contains("output = not (not (A and B) and not (B and C) and not (A and C));", form.txtResult.Text)
+            Assert.Contains("Circuit Output meets the Input specification", form.txtResult.Text)
+            form.Close()
+        End Using
+    End Sub
+End Class

@@ -55,15 +55,15 @@ Partial Module SYN_Ckt_plot
                 in_count = 0
                 ReDim in_label(UBound(nl) + 1)
                 For increm = 0 To UBound(nl)
-                    term = UCase(Trim(nl(increm)))
-                    If term <> "" Then
+                    ' Stored net numbers: 1..3 the constants, then the inputs, then the parts.
+                    term = Trim(nl(increm))
+                    If IsNumeric(term) Then
                         in_count = in_count + 1
-                        If IsNumeric(term) AndAlso CInt(term) + 3 <= .xstimLast Then
-                            term = Netlist_name(CInt(term) + 3)
-                        ElseIf term = "L" Or term = "H" Or term = "X" Then
-                            term = Netlist_name(InStr("LHX", term))
+                        If CInt(term) <= .xstimLast Then
+                            in_label(in_count) = Netlist_name(CInt(term))
+                        Else
+                            in_label(in_count) = CStr(CInt(term) - 3)
                         End If
-                        in_label(in_count) = term
                     End If
                 Next
             Else

@@ -4,8 +4,9 @@ Option Explicit On
 Partial Module SYN_Ckt_plot
     '************ Load Map Field (one Part Symbol) for Plot *******
     ''' <summary>
-    ''' Places one part's symbol and wires into the map that Plot_Circuit prints; returns the
-    ''' number of map lines its inputs take.
+    ''' Places one part's symbol and wires into the map that Plot_Circuit prints. Returns where
+    ''' its inputs start for Place_Part: 1 when input k is on line k-1 of the part (gates), 2 when
+    ''' it is on line k (flip-flops and the other pin symbols).
     ''' </summary>
     Private Function Load_Map_with_Part(ByRef spec As SpecRecord, ByVal Map_line_length As Integer, ByRef Print_Map_array() As String, ByRef map_field_num As Integer, ByRef first_line_min As Integer, ByRef part_num As Integer, ByRef Boolean_expression() As String, ByRef Boolean_part_plot_order() As Integer, ByRef Boolean_part_plot_order_count As Integer, ByRef Boolean_Trace_Back_Part_in_Progress() As Boolean, ByRef first_line_min_sav As Integer, ByRef Map_field() As MapRecord, ByRef Map_load_order_of_Parts_list() As Integer, ByRef Netlist_name() As String, ByRef Part_used_count As Integer, ByRef perm_number_cp() As Integer, ByRef Print_map_Line_is_active() As Boolean) As Integer
         '*

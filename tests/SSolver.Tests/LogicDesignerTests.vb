@@ -7,6 +7,7 @@ Imports SSolver.My
 ''' Jobs of the Logic Designer - Draw, run in this process through the window's own controls and
 ''' handlers. Dialogs are answered by Answer, message boxes by the answers queued in Msg_Answers.
 ''' </summary>
+<Collection("SSolver globals")>
 Public Class LogicDesignerTests
     Implements IDisposable
 

@@ -2,7 +2,7 @@
 ''' Logic Simulator: the batch job "sim FILE", Go in the simulator window and the flip-flop rules.
 ''' </summary>
 Public Class SimulatorTests
-    Private Const Majority_spec As String =
+    Friend Const Majority_spec As String =
         "PARTS    nand=3  nand3  output" & vbCrLf &
         "NETLIST  1,2  2,3  1,3  4,5,6  7" & vbCrLf &
         "IN_OUT_SIGNALS" & vbCrLf &
@@ -40,19 +40,25 @@ Public Class SimulatorTests
         Assert.Matches("output +[01x]1100110111xx0; +output bits", out)
         Assert.Contains("Output mismatch at tic 14", out)
     End Sub
+End Class
 
+''' <summary>Go in the simulator window, in this process (it sets the program's globals).</summary>
+<Collection("SSolver globals")>
+Public Class SimulatorWindowTests
     <Fact>
     Public Sub Go_in_the_simulator_window_shows_the_simulation()
-        App_root = Path.Combine(New_Install(), "SSolver", "bin")
-        Dim spec_file As String = Path.Combine(App_root, "majority.txt")
-        File.WriteAllText(spec_file, Majority_spec)
+        Dim spec_file As String = Path.Combine(New_Install(), "majority.txt")
+        File.WriteAllText(spec_file, SimulatorTests.Majority_spec)
         Command_Line_App = False
-        Initialize_Constant_Arrays()
-        Initialize_Symbol_Array()
-        ReDim Part_Info_Array(98)
-        Initialize_Constant_Arrays_Part_Info()
-        Initialize_LineDraw_codes()
-        Initialize_Scan_line_codes()
+        If Part_Info_Array Is Nothing Then
+            ' what SS_Main sets up before a window opens
+            Initialize_Constant_Arrays()
+            Initialize_Symbol_Array()
+            ReDim Part_Info_Array(98)
+            Initialize_Constant_Arrays_Part_Info()
+            Initialize_LineDraw_codes()
+            Initialize_Scan_line_codes()
+        End If
         For i As Integer = 0 To 200
             Str_Config(i) = ""
         Next

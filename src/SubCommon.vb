@@ -88,9 +88,9 @@ Err1:   MsgBox("Hyperlink Error: " & Err.Description)
         Dim Search_string As String = txtSearch.Text               ' search string
         Dim rtb_cursor_pos As Integer = rtb.SelectionStart              ' Current cursor position
 
-        If InStr(Search_string, vbCrLf) >= 1 And Busy = False Then
+        If InStr(Search_string, vbLf) >= 1 And Busy = False Then       ' Enter: vbCrLf, or vbLf alone under Mono
             Busy = True
-            Search_string = Replace_Multiple(Search_string, vbCrLf, "")
+            Search_string = Replace_Multiple(Replace_Multiple(Search_string, vbCr, ""), vbLf, "")
 
             If Search_string <> "" Then             ' Replace TAB with SPACE
                 ' Tabs become single spaces before matching.

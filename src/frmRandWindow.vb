@@ -71,6 +71,10 @@ Partial Friend Class frmRandWindow
         End If
     End Sub
 
+    Private Sub ComboBox1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ComboBox1.Click
+        ComboBox1.DroppedDown = True
+    End Sub
+
     Private Sub ComboBox1_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         If form_loaded Then
             Dim This_App_Name As String = CStr(ComboBox1.SelectedItem)

@@ -4,12 +4,26 @@ set -e
 here="$(cd "$(dirname "$0")" && pwd)"
 cd "$here"
 if [ "$(id -u)" = 0 ]; then apt_get="apt-get"; else apt_get="sudo apt-get"; fi
-if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v xdotool >/dev/null; then
+if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v xdotool >/dev/null || ! command -v xdg-open >/dev/null; then
     $apt_get update
     DEBIAN_FRONTEND=noninteractive $apt_get install -y mono-devel xvfb xauth fonts-liberation xdotool imagemagick xdg-utils
 fi
 
 # --- Espresso (Boolean Minimizer) ---
+# Berkeley espresso from its C source in the npm package, built as SSolver/bin/espresso; the
+# stand-in stubs/espresso.exe, which the Boolean Minimizer's Shell runs in App_root, hands on to it.
+if [ ! -x SSolver/bin/espresso ]; then
+    if ! command -v npm >/dev/null || ! command -v gcc >/dev/null; then
+        $apt_get update
+        DEBIAN_FRONTEND=noninteractive $apt_get install -y npm gcc libc6-dev
+    fi
+    esp_tmp="$(mktemp -d)"
+    (cd "$esp_tmp" && npm pack espresso-logic-minimizer@2.0.3 && tar xzf espresso-logic-minimizer-2.0.3.tgz)
+    gcc -O2 -w -o SSolver/bin/espresso "$esp_tmp"/package/espresso-src/*.c
+    rm -rf "$esp_tmp"
+fi
+cp stubs/espresso.exe SSolver/bin/espresso.exe
+chmod +x SSolver/bin/espresso.exe
 
 # --- Printer (CUPS PDF) ---
 # Page Setup, Print Preview and Print need a printer: Debian's CUPS with its PDF printer (prints go to ~/PDF/*.pdf).

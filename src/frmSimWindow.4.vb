@@ -518,7 +518,7 @@ Partial Friend Class frmSimWindow
         If response = DialogResult.Cancel Then
             Exit Sub
         ElseIf StrComp(LCase(System.IO.Path.GetExtension(openDialog.FileName)), ".html", CompareMethod.Text) = 0 Then
-            System.Diagnostics.Process.Start(openDialog.FileName)
+            Shell_Open(openDialog.FileName)
         Else
             flag = File_is_ASCII(openDialog.FileName)
             If flag Then

@@ -557,7 +557,9 @@ Simulation_Error:
     txtResult.SelectionLength = 10000000
   End Sub
 
-  Private Sub txtResult_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtResult.SelectionChanged
+  ' Mono's RichTextBox does not raise SelectionChanged for mouse or key selections, so mouse and
+  ' key releases run it too.
+  Private Sub txtResult_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtResult.SelectionChanged, txtResult.MouseUp, txtResult.KeyUp
 
     ' Converts the caret into a 1-based screen line and a 1-based column within that row.
     Dim Probe_col As Integer = txtResult.SelectionStart

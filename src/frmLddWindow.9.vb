@@ -8,9 +8,10 @@ Partial Friend Class frmLddWindow
 
     ''' <summary>
     ''' Updates the status line and clears both LDD numbers on every caret move, so a stale part or
-    ''' connector number never survives an empty selection.
+    ''' connector number never survives an empty selection. Mono's RichTextBox does not raise
+    ''' SelectionChanged for mouse or key selections, so mouse and key releases run it too.
     ''' </summary>
-    Private Sub txtEquation_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEquation.SelectionChanged
+    Private Sub txtEquation_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEquation.SelectionChanged, txtEquation.MouseUp, txtEquation.KeyUp
         Dim Input_output_number As String
         Dim connector As Boolean
 

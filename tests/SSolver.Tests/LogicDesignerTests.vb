@@ -341,4 +341,17 @@ Public Class LogicDesignerTests
         Assert.True(Run("Name_OK", "A B(0:3) Y", Split_String_to_Array("A B(0:3) Y")))
         Assert.Equal(5, Msgs.Count)
     End Sub
+
+    <Fact>
+    Public Sub Every_shipped_example_loads_draws_and_simulates()
+        Dim examples() As String = Directory.GetFiles(App_root & "\Examples\LDD-SIM", "*.txt", SearchOption.AllDirectories)
+        Assert.Equal(3, examples.Select(Function(f) Path.GetDirectoryName(f)).Distinct().Count())
+        For Each f As String In examples
+            Run("load_file", f)
+            Assert.Contains(">>", W.txtEquation.Text)
+            W.cmdDoIt.PerformClick()
+            Assert.True(MyProject.Forms.frmLDDSimWindow.txtResult.Text.Contains("Circuit Output meets the Input specification"), f)
+        Next
+        Assert.Empty(Msgs)
+    End Sub
 End Class

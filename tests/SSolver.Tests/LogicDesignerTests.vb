@@ -37,7 +37,7 @@ Public Class LogicDesignerTests
         For i As Integer = 1 To 200 : Str_Config(i) = "False" : Next
         For i As Integer = 171 To 179 Step 4 : Str_Config(i) = "0" : Str_Config(i + 1) = "0" : Str_Config(i + 2) = "900" : Str_Config(i + 3) = "700" : Next
         For i As Integer = 93 To 140 : Str_Config(i) = "" : Next
-        Str_Config(33) = "1" : Str_Config(39) = "True"
+        Str_Config(33) = "1" : Str_Config(39) = "True" : Str_Config(92) = "5" : Str_Config(95) = "3" : Str_Config(96) = "19"
         AddHandler Watch.Tick, AddressOf Close_Message_Boxes
         Watch.Start()
         W = MyProject.Forms.frmLddWindow
@@ -144,7 +144,7 @@ Public Class LogicDesignerTests
         "IN_OUT_SIGNALS" & vbCrLf & "A 01010101;" & vbCrLf & "B 00110011;" & vbCrLf & "Y_cmp 00010001;" & vbCrLf & "END_OF_SPEC"
 
     <Fact>
-    Public Sub New_Save_Open_and_recent_files()
+    Public Sub New_Save_Open_recent_files_and_options()
         W.mnuNew.PerformClick()
         Has("PARTS inv conn_output")
         Dim f As String = Install & "\saved.txt"
@@ -160,6 +160,13 @@ Public Class LogicDesignerTests
         Assert.Equal("1  " & f, W.mnuRecent1.Text)
         W.mnuRecent1.PerformClick()
         Assert.Equal(f, Private_Field("Rqmts_Spec_File_Name"))
+        Dim shown As Boolean = False
+        Answer(Of frmOptions)(Sub(o)
+                                  shown = True
+                                  o.ButtonCancel.PerformClick()
+                              End Sub)
+        W.mnuOptions.PerformClick()
+        Assert.True(shown)
         Assert.Empty(Msgs)
     End Sub
 
@@ -214,7 +221,7 @@ Public Class LogicDesignerTests
     End Sub
 
     <Fact>
-    Public Sub Rom_data_comments_and_the_design_file_viewer()
+    Public Sub Rom_data_undo_redo_comments_and_the_design_file_viewer()
         Load_Design(AND3_DESIGN)
         W.mnuViewDesignFile.PerformClick()
         Assert.True(MyProject.Forms.frmLddViewSpec.Visible)
@@ -226,6 +233,10 @@ Public Class LogicDesignerTests
         Answer(Of frmRomInputData)(Sub(f) f.ButtonData.PerformClick())
         Answer_Signals("01X1")
         Press(Keys.Space)
+        Has("rom_01X1")
+        Run("mnuUndo_Click", W.mnuUndo, EventArgs.Empty)
+        Has("rom_0101")
+        Run("mnuRedo_Click", W.mnuRedo, EventArgs.Empty)
         Has("rom_01X1")
         Answer(Of frmLddComments)(Sub(f)
                                       f.txtComments.Text = "demo" & vbLf & "# kept"

@@ -286,6 +286,15 @@ Public Class LogicDesignerTests
                                     End Sub)
         Click(sim, "lblOptions_Click")
         Has("OPTIONS NO_GLIT" & vbCrLf)
+        ' the other output options each re-run the simulation without an error
+        For Each rb As RadioButton In {sim.optWave0, sim.optWave2, sim.optWave3, sim.optWave4, sim.optSW}
+            rb.Checked = True
+        Next
+        For Each cb As CheckBox In {sim.cbFormatC, sim.cbComments, sim.cbExpandHex, sim.cbFormatOnly}
+            cb.Checked = Not cb.Checked
+        Next
+        sim.optWave1.Checked = True
+        Assert.Contains("C      00000111;", sim.txtResult.Text)
         Assert.Empty(Msgs)
     End Sub
 

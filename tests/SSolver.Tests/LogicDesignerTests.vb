@@ -182,10 +182,12 @@ Public Class LogicDesignerTests
         Answer_Signals("3")
         Press(Keys.Space)
         Has("NETLIST 1,2 L 3 3")
-        ' Space on the output pin: it takes inverter 5
+        ' the output pin through the Edit Parts / Output list: it takes inverter 5
         Select_Output(">>")
         Answer_Signals("5")
-        Press(Keys.Space)
+        W.ComboBoxEditParts.Items.Clear()
+        W.ComboBoxEditParts.Items.Add("Edit Inputs / Properties")
+        W.ComboBoxEditParts.SelectedIndex = 0
         Has("NETLIST 1,2 L 3 5")
         ' Delete on inverter 4 (confirmed): 5 becomes 4 wherever it is used
         Select_Output("4")

@@ -7,6 +7,7 @@ Imports SSolver.My
 ''' Jobs of the Logic Designer - Draw, run in this process through the window's own controls and
 ''' handlers. Dialogs are answered by Answer, message boxes by the answers queued in Msg_Answers.
 ''' </summary>
+<Collection("SSolver globals")>
 Public Class LogicDesignerTests
     Implements IDisposable
 
@@ -34,6 +35,7 @@ Public Class LogicDesignerTests
             Initialize_Scan_line_codes()
             Install = inst
         End If
+        App_root = Install & "\SSolver\bin"
         For i As Integer = 1 To 200 : Str_Config(i) = "False" : Next
         For i As Integer = 171 To 179 Step 4 : Str_Config(i) = "0" : Str_Config(i + 1) = "0" : Str_Config(i + 2) = "900" : Str_Config(i + 3) = "700" : Next
         For i As Integer = 93 To 140 : Str_Config(i) = "" : Next

@@ -113,7 +113,7 @@ Partial Friend Class frmLddWindow
 		'Load the file and deal with similar file suffixes
 		
 		If StrComp(LCase(System.IO.Path.GetExtension(openDialog.FileName)), ".html", CompareMethod.Text) = 0 Then
-			System.Diagnostics.Process.Start(openDialog.FileName)
+			Shell_Open(openDialog.FileName)
 			Exit Sub
 		End If
 		

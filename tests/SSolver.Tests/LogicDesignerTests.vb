@@ -7,6 +7,7 @@ Imports SSolver.My
 ''' Jobs of the Logic Designer - Draw, run in this process through the window's own controls and
 ''' handlers. Dialogs are answered by Answer, message boxes by the answers queued in Msg_Answers.
 ''' </summary>
+<Collection("SSolver globals")>
 Public Class LogicDesignerTests
     Implements IDisposable
 
@@ -34,10 +35,11 @@ Public Class LogicDesignerTests
             Initialize_Scan_line_codes()
             Install = inst
         End If
+        App_root = Install & "\SSolver\bin"
         For i As Integer = 1 To 200 : Str_Config(i) = "False" : Next
         For i As Integer = 171 To 179 Step 4 : Str_Config(i) = "0" : Str_Config(i + 1) = "0" : Str_Config(i + 2) = "900" : Str_Config(i + 3) = "700" : Next
         For i As Integer = 93 To 140 : Str_Config(i) = "" : Next
-        Str_Config(33) = "1" : Str_Config(39) = "True"
+        Str_Config(33) = "1" : Str_Config(39) = "True" : Str_Config(92) = "5" : Str_Config(95) = "3" : Str_Config(96) = "19"
         AddHandler Watch.Tick, AddressOf Close_Message_Boxes
         Watch.Start()
         W = MyProject.Forms.frmLddWindow
@@ -144,7 +146,7 @@ Public Class LogicDesignerTests
         "IN_OUT_SIGNALS" & vbCrLf & "A 01010101;" & vbCrLf & "B 00110011;" & vbCrLf & "Y_cmp 00010001;" & vbCrLf & "END_OF_SPEC"
 
     <Fact>
-    Public Sub New_Save_Open_and_recent_files()
+    Public Sub New_Save_Open_recent_files_and_options()
         W.mnuNew.PerformClick()
         Has("PARTS inv conn_output")
         Dim f As String = Install & "\saved.txt"
@@ -160,6 +162,13 @@ Public Class LogicDesignerTests
         Assert.Equal("1  " & f, W.mnuRecent1.Text)
         W.mnuRecent1.PerformClick()
         Assert.Equal(f, Private_Field("Rqmts_Spec_File_Name"))
+        Dim shown As Boolean = False
+        Answer(Of frmOptions)(Sub(o)
+                                  shown = True
+                                  o.ButtonCancel.PerformClick()
+                              End Sub)
+        W.mnuOptions.PerformClick()
+        Assert.True(shown)
         Assert.Empty(Msgs)
     End Sub
 
@@ -175,10 +184,12 @@ Public Class LogicDesignerTests
         Answer_Signals("3")
         Press(Keys.Space)
         Has("NETLIST 1,2 L 3 3")
-        ' Space on the output pin: it takes inverter 5
+        ' the output pin through the Edit Parts / Output list: it takes inverter 5
         Select_Output(">>")
         Answer_Signals("5")
-        Press(Keys.Space)
+        W.ComboBoxEditParts.Items.Clear()
+        W.ComboBoxEditParts.Items.Add("Edit Inputs / Properties")
+        W.ComboBoxEditParts.SelectedIndex = 0
         Has("NETLIST 1,2 L 3 5")
         ' Delete on inverter 4 (confirmed): 5 becomes 4 wherever it is used
         Select_Output("4")
@@ -214,7 +225,7 @@ Public Class LogicDesignerTests
     End Sub
 
     <Fact>
-    Public Sub Rom_data_comments_and_the_design_file_viewer()
+    Public Sub Rom_data_undo_redo_comments_and_the_design_file_viewer()
         Load_Design(AND3_DESIGN)
         W.mnuViewDesignFile.PerformClick()
         Assert.True(MyProject.Forms.frmLddViewSpec.Visible)
@@ -226,6 +237,10 @@ Public Class LogicDesignerTests
         Answer(Of frmRomInputData)(Sub(f) f.ButtonData.PerformClick())
         Answer_Signals("01X1")
         Press(Keys.Space)
+        Has("rom_01X1")
+        Run("mnuUndo_Click", W.mnuUndo, EventArgs.Empty)
+        Has("rom_0101")
+        Run("mnuRedo_Click", W.mnuRedo, EventArgs.Empty)
         Has("rom_01X1")
         Answer(Of frmLddComments)(Sub(f)
                                       f.txtComments.Text = "demo" & vbLf & "# kept"
@@ -275,6 +290,15 @@ Public Class LogicDesignerTests
                                     End Sub)
         Click(sim, "lblOptions_Click")
         Has("OPTIONS NO_GLIT" & vbCrLf)
+        ' the other output options each re-run the simulation without an error
+        For Each rb As RadioButton In {sim.optWave0, sim.optWave2, sim.optWave3, sim.optWave4, sim.optSW}
+            rb.Checked = True
+        Next
+        For Each cb As CheckBox In {sim.cbFormatC, sim.cbComments, sim.cbExpandHex, sim.cbFormatOnly}
+            cb.Checked = Not cb.Checked
+        Next
+        sim.optWave1.Checked = True
+        Assert.Contains("C      00000111;", sim.txtResult.Text)
         Assert.Empty(Msgs)
     End Sub
 
@@ -340,5 +364,18 @@ Public Class LogicDesignerTests
         Next
         Assert.True(Run("Name_OK", "A B(0:3) Y", Split_String_to_Array("A B(0:3) Y")))
         Assert.Equal(5, Msgs.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Every_shipped_example_loads_draws_and_simulates()
+        Dim examples() As String = Directory.GetFiles(App_root & "\Examples\LDD-SIM", "*.txt", SearchOption.AllDirectories)
+        Assert.Equal(3, examples.Select(Function(f) Path.GetDirectoryName(f)).Distinct().Count())
+        For Each f As String In examples
+            Run("load_file", f)
+            Assert.Contains(">>", W.txtEquation.Text)
+            W.cmdDoIt.PerformClick()
+            Assert.True(MyProject.Forms.frmLDDSimWindow.txtResult.Text.Contains("Circuit Output meets the Input specification"), f)
+        Next
+        Assert.Empty(Msgs)
     End Sub
 End Class

@@ -18,24 +18,7 @@ Public Class LogicDesignerTests
     Private ReadOnly W As frmLddWindow
 
     Public Sub New()
-        If Install Is Nothing Then
-            ' what SS_Main sets up before a window opens
-            Dim inst As String = New_Install()
-            App_root = inst & "\SSolver\bin"
-            Directory.CreateDirectory(App_root & "\Macros")
-            Initialize_Constant_Arrays()
-            Initialize_Symbol_Array()
-            ReDim Part_Info_Array(98)
-            Initialize_Constant_Arrays_Part_Info()
-            Macro_Load_Number = 0
-            Add_Macros("\Macros", 1)
-            Add_Macros("\SS_mac", 2)
-            Compute_Macro_Subpt_cnt_totals()
-            Initialize_LineDraw_codes()
-            Initialize_Scan_line_codes()
-            Install = inst
-        End If
-        App_root = Install & "\SSolver\bin"
+        Install = Set_Up_Globals()
         For i As Integer = 1 To 200 : Str_Config(i) = "False" : Next
         For i As Integer = 171 To 179 Step 4 : Str_Config(i) = "0" : Str_Config(i + 1) = "0" : Str_Config(i + 2) = "900" : Str_Config(i + 3) = "700" : Next
         For i As Integer = 93 To 140 : Str_Config(i) = "" : Next

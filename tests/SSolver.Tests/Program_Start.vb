@@ -65,4 +65,32 @@ Friend Module Program_Start
         Loop While Now < until
         Return ""
     End Function
+
+    Private Globals_install As String
+
+    ''' <summary>
+    ''' What SS_Main sets up before a window opens, done once in this test process on a copy of the
+    ''' program folder; App_root points at it again on every call. Returns the install path.
+    ''' </summary>
+    Friend Function Set_Up_Globals() As String
+        If Globals_install Is Nothing Then
+            Globals_install = New_Install()
+            App_root = Globals_install & "\SSolver\bin"
+            Directory.CreateDirectory(App_root & "\Temp")
+            Directory.CreateDirectory(App_root & "\Macros")
+            QueryPerformanceFrequency(QPC_Freq)
+            Initialize_Constant_Arrays()
+            Initialize_Symbol_Array()
+            ReDim Part_Info_Array(98)
+            Initialize_Constant_Arrays_Part_Info()
+            Macro_Load_Number = 0
+            Add_Macros("\Macros", 1)
+            Add_Macros("\SS_mac", 2)
+            Compute_Macro_Subpt_cnt_totals()
+            Initialize_LineDraw_codes()
+            Initialize_Scan_line_codes()
+        End If
+        App_root = Globals_install & "\SSolver\bin"
+        Return Globals_install
+    End Function
 End Module

@@ -50,15 +50,7 @@ Public Class SimulatorWindowTests
         Dim spec_file As String = Path.Combine(New_Install(), "majority.txt")
         File.WriteAllText(spec_file, SimulatorTests.Majority_spec)
         Command_Line_App = False
-        If Part_Info_Array Is Nothing Then
-            ' what SS_Main sets up before a window opens
-            Initialize_Constant_Arrays()
-            Initialize_Symbol_Array()
-            ReDim Part_Info_Array(98)
-            Initialize_Constant_Arrays_Part_Info()
-            Initialize_LineDraw_codes()
-            Initialize_Scan_line_codes()
-        End If
+        Set_Up_Globals()
         For i As Integer = 0 To 200
             Str_Config(i) = ""
         Next

@@ -18,24 +18,7 @@ Public Class SynthesisTests
     Private Shared Install As String
 
     Public Sub New()
-        If Install Is Nothing Then
-            ' what SS_Main sets up before a window opens
-            Install = New_Install()
-            App_root = Install & "\SSolver\bin"
-            Directory.CreateDirectory(App_root & "\Temp")
-            Directory.CreateDirectory(App_root & "\Macros")
-            Initialize_Constant_Arrays()
-            Initialize_Symbol_Array()
-            ReDim Part_Info_Array(98)
-            Initialize_Constant_Arrays_Part_Info()
-            Macro_Load_Number = 0
-            Add_Macros("\Macros", 1)
-            Add_Macros("\SS_mac", 2)
-            Compute_Macro_Subpt_cnt_totals()
-            Initialize_LineDraw_codes()
-            Initialize_Scan_line_codes()
-            QueryPerformanceFrequency(QPC_Freq)
-        End If
+        Install = Set_Up_Globals()
         For i As Integer = 1 To 200 : Str_Config(i) = "False" : Next
         Str_Config(167) = "0" : Str_Config(168) = "0" : Str_Config(169) = "900" : Str_Config(170) = "700"
         Str_Config(53) = "1" : Str_Config(54) = "" : Str_Config(55) = "250" : Str_Config(56) = "True" : Str_Config(59) = "True"

@@ -96,10 +96,6 @@ Module SubMain
     Private tics_prev As Long
 
     ''' <summary>
-    ''' Both fill their ByRef argument. SS_Main uses the frequency call to set QPC_Freq at startup.
-    ''' </summary>
-
-    ''' <summary>
     ''' Indices 0 to 200. Load_Config and Save_Config only read and write indices 1 to 200, so index
     ''' 0 is always left empty.
     ''' </summary>

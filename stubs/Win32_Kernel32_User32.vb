@@ -6,6 +6,9 @@ Option Explicit On
 ''' GetKeyState answers from the key messages that the program's own windows receive.
 ''' </summary>
 Module Win32_Kernel32_User32
+    ''' <summary>
+    ''' Both fill their ByRef argument. SS_Main uses the frequency call to set QPC_Freq at startup.
+    ''' </summary>
     Friend Function QueryPerformanceCounter(ByRef X As Long) As Boolean
         X = Stopwatch.GetTimestamp()
         Return True

@@ -29,7 +29,7 @@ Public Class BooleanMinimizerTests
         For Each o As String In options
             If o.StartsWith("format ") Then f.txtOutFormat.Text = o.Substring(7)
         Next
-        GetType(frmBoolWindow).GetMethod("cmdDoIt_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.cmdDoIt, EventArgs.Empty})
+        Call_Private(f, "cmdDoIt_Click", f.cmdDoIt, EventArgs.Empty)
         Return File.ReadAllText(BEQ_Output_File_PathName)
     End Function
 
@@ -104,7 +104,7 @@ Public Class BooleanMinimizerTests
         Dim close_later As New Timer With {.Interval = 1000}
         AddHandler close_later.Tick, Sub()
                                          close_later.Stop()
-                                         GetType(frmBoolWindow).GetMethod("frmBoolWindow_FormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, New FormClosingEventArgs(CloseReason.UserClosing, False)})
+                                         Call_Private(f, "frmBoolWindow_FormClosing", f, New FormClosingEventArgs(CloseReason.UserClosing, False))
                                      End Sub
         close_later.Start()
         Assert.DoesNotContain(" (300) Boolean equations processed", Go(input.ToString, "Minimize"))

@@ -86,7 +86,7 @@ Public Class LogicDesignerTests
     End Sub
 
     Private Function Run(name As String, ParamArray args() As Object) As Object
-        Return GetType(frmLddWindow).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(W, args)
+        Return Call_Private(W, name, args)
     End Function
 
     ''' <summary>Loads a design through the same loader as Open and the recent list.</summary>
@@ -239,7 +239,7 @@ Public Class LogicDesignerTests
         "Y_cmp 00000001;" & vbCrLf & "END_OF_SPEC"
 
     Private Shared Sub Click(f As Form, handler As String)
-        f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+        Call_Private(f, handler, f, EventArgs.Empty)
     End Sub
 
     <Fact>

@@ -93,4 +93,10 @@ Friend Module Program_Start
         App_root = Globals_install & "\SSolver\bin"
         Return Globals_install
     End Function
+
+    ''' <summary>Calls a handler or routine of the program that is not Friend (a Type for a Shared one).</summary>
+    Friend Function Call_Private(target As Object, name As String, ParamArray args() As Object) As Object
+        Dim t As Type = If(TypeOf target Is Type, CType(target, Type), target.GetType())
+        Return t.GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static).Invoke(If(TypeOf target Is Type, Nothing, target), args)
+    End Function
 End Module

@@ -13,11 +13,6 @@ Imports SSolver.My
 <Collection("SSolver globals")>
 Public Class SharedWindowsTests
 
-    Private Shared Function Call_Private(target As Object, name As String, ParamArray args() As Object) As Object
-        Dim t As Type = If(TypeOf target Is Type, CType(target, Type), target.GetType())
-        Return t.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static).Invoke(If(TypeOf target Is Type, Nothing, target), args)
-    End Function
-
     ''' <summary>Runs act on the modal form f once it shows (ShowDialog returns when act closes it).</summary>
     Private Shared Sub On_Shown(f As Form, act As Action)
         Dim tm As New Timer With {.Interval = 100}

@@ -82,7 +82,7 @@ Public Class SynthesisTests
                                End Sub
         watch.Start()
         f.txtEquation.Text = spec_text
-        GetType(frmSynWindow).GetMethod("cmdDoIt_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.cmdDoIt, EventArgs.Empty})
+        Call_Private(f, "cmdDoIt_Click", f.cmdDoIt, EventArgs.Empty)
         watch.Stop()
         Assert.Empty(boxes)
         Return f.txtResult.Text
@@ -127,7 +127,7 @@ Public Class SynthesisTests
         Dim close_later As New Timer With {.Interval = 1500}
         AddHandler close_later.Tick, Sub()
                                          close_later.Stop()
-                                         GetType(frmSynWindow).GetMethod("frmSynWindow_FormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, New FormClosingEventArgs(CloseReason.UserClosing, False)})
+                                         Call_Private(f, "frmSynWindow_FormClosing", f, New FormClosingEventArgs(CloseReason.UserClosing, False))
                                      End Sub
         close_later.Start()
         Dim watch As Stopwatch = Stopwatch.StartNew()

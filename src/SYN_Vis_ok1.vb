@@ -47,19 +47,52 @@ Module SYN_Vis_ok1
     End Function
 
     ''' <summary>
-    ''' Identical parts in a row (Duplicate_part FIRST .. LAST) are interchangeable, so only the
-    ''' order in which a part's inputs, compared pin by pin, are not below those of the part before
-    ''' it is tried. True refuses the candidate.
+    ''' Identical parts in a row (Duplicate_part FIRST .. LAST) are interchangeable. Once a part's
+    ''' last pin is filled, the part is refused when its inputs, compared pin by pin, are below
+    ''' those of the part before it, but only where the search also tries the two parts swapped:
+    ''' with the two parts' numbers exchanged, each part's sources stand in the other part's lists
+    ''' and the swapped order is not itself refused. Where the lists don't let it tell, nothing is
+    ''' refused, so that no circuit that the lists allow is lost. True refuses the candidate.
     ''' </summary>
     Friend Function Duplicate_part(ByRef spec As SpecRecord) As Boolean
-        Dim width, col As Integer
+        Dim width, first_col, col, p_key, q_key, order, swapped_order As Integer
         width = Input_pin(Next_column).Input_count
-        If Input_pin(Next_column).First_input_col - width < 1 Then Return False
-        For col = Input_pin(Next_column).First_input_col To Next_column - 1
-            ' An earlier pin already differs, so the order of the two parts is settled.
-            If Perm_number_sort(col) <> Perm_number_sort(col - width) Then Return False
+        first_col = Input_pin(Next_column).First_input_col
+        If first_col - width < 1 Or Input_pin(Next_column).Position < width Then Return False
+        Dup_p_out = Input_pin(first_col - width).Output_number
+        Dup_q_out = Input_pin(first_col).Output_number
+        For col = first_col To Next_column
+            p_key = Perm_number_sort(col - width)
+            q_key = If(col = Next_column, Next_number_sort, Perm_number_sort(col))
+            ' The first pin that differs decides, in this order and in the swapped one.
+            If order = 0 Then order = Math.Sign(q_key - p_key)
+            If swapped_order = 0 Then swapped_order = Math.Sign(Swapped_key(p_key) - Swapped_key(q_key))
+            If Not In_SSL_list(col - width, If(col = Next_column, Next_number_dupt, spec.Perm_number_dupt(col)), q_key) Or
+               Not In_SSL_list(col, spec.Perm_number_dupt(col - width), p_key) Then Return False
         Next
-        Return Next_number_sort < Perm_number_sort(Next_column - width)
+        Return order < 0 And swapped_order >= 0
+    End Function
+
+    ' The two identical parts that Duplicate_part compares.
+    Private Dup_p_out, Dup_q_out As Integer
+
+    Private Function Swapped_key(ByVal key As Integer) As Integer
+        If key = Dup_p_out Then Return Dup_q_out
+        If key = Dup_q_out Then Return Dup_p_out
+        Return key
+    End Function
+
+    ''' <summary>
+    ''' True when the column's list holds the source of this dupt code and sort key with the two
+    ''' parts' numbers exchanged (a dupt code grows by 2 a source number).
+    ''' </summary>
+    Private Function In_SSL_list(ByVal col As Integer, ByVal dupt As Integer, ByVal key As Integer) As Boolean
+        dupt = dupt + 2 * (Swapped_key(key) - key)
+        For i As Integer = 1 To SSL_Src_count_max
+            If SSL_base_list(col, i) = 0 Then Exit For
+            If SSL_dupt_list(col, i) = dupt Then Return True
+        Next
+        Return False
     End Function
 
     ''' <summary>

@@ -194,13 +194,16 @@ Public Class SynthesisTests
 
     <Fact>
     Public Sub Identical_parts_are_tried_in_one_order_only()
-        Dim spec As SpecRecord = Circuit(False, False, Logic_Primitive_type.nand_gate, Logic_Primitive_type.nand_gate)
-        Assert.True(Place(spec, 5, 6))
-        ' nand8(A, ..) after nand7(B, C) is nand7 and nand8 swapped
-        Next_column = 3 : Next_number_sort = 4
-        Assert.True(Duplicate_part(spec))
-        Next_number_sort = 6
-        Assert.False(Duplicate_part(spec))
+        ' the XOR's identical NANDs could be placed in any order, and each order is one circuit
+        Assert.Contains(" 1 circuit solution found", Go(Xor_from_nands.Replace("OPTIONS", "OPTIONS SOLUTION_All")))
+    End Sub
+
+    <Fact>
+    Public Sub Identical_parts_whose_lists_allow_one_order_only_are_kept()
+        ' the second flip-flop's D may take only the first flip-flop, the first's only the NOR
+        Dim result As String = Go("OPTIONS FF_ALL_SYNC OUT_SYNChronous" & vbCrLf & "PARTS dff<3 nor<2 inv<2" & vbCrLf & "IN_OUT_SIGNALS" & vbCrLf &
+            " Clk:clk __==__==__==__==__==__==__==__==__==__==__==__==;" & vbCrLf & " Q __====________====________====________====______;" & vbCrLf)
+        Assert.Contains("(1) Q = dff(not (Q or dff(Q, Clk)), Clk);", result)
     End Sub
 
     <Fact>

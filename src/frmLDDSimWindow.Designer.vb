@@ -223,7 +223,6 @@ Partial Class frmLDDSimWindow
         Me.cbFormatC.Text = "!  &&&&  ||"
         Me.ToolTip1.SetToolTip(Me.cbFormatC, "C/C++ Format for Not, And, Or")
         Me.cbFormatC.UseVisualStyleBackColor = True
-        Me.cbFormatC.Visible = False
         '
         'cbLogicCircuit
         '

@@ -261,7 +261,6 @@ Partial Class frmSynWindow
         Me.cbFormatC.Text = "!  &&&&  ||"
         Me.ToolTip1.SetToolTip(Me.cbFormatC, "C/C++ Format for Not, And, Or")
         Me.cbFormatC.UseVisualStyleBackColor = True
-        Me.cbFormatC.Visible = False
         '
         'cbLogicCircuit
         '

@@ -29,9 +29,9 @@ Partial Friend Class frmBoolWindow
         End If
     End Sub
     Private Sub mnuEdit_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEdit.DropDownClosed
-        ' Reassigns txtEquation's selection start to its own value after the menu closes. The
+        ' Reselects txtEquation's own selection start and length after the menu closes. The
         ' form_loaded guard keeps this from running before the form has finished loading.
-        If form_loaded Then txtEquation.SelectionStart = txtEquation.SelectionStart
+        If form_loaded Then txtEquation.Select(txtEquation.SelectionStart, Len(txtEquation.SelectedText))
     End Sub
     ''' <summary>
     ''' Cut always works on txtEquation, whichever pane has focus, and does nothing when the

@@ -161,7 +161,7 @@ Friend Class frmLDDSimWindow
 
   Private Sub mnuEdit_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEdit.DropDownClosed
     If Not form_loaded Then Exit Sub
-    txtResult.SelectionStart = txtResult.SelectionStart
+    txtResult.Select(txtResult.SelectionStart, Len(txtResult.SelectedText))
   End Sub
 
   Private Sub frmLDDSimWindow_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize

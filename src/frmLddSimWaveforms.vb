@@ -215,7 +215,7 @@ Friend Class frmLddSimWaveforms
         ' Skipped until Load has run.
         If form_loaded Then
 
-            txtWaveform.SelectionStart = txtWaveform.SelectionStart
+            txtWaveform.Select(txtWaveform.SelectionStart, Len(txtWaveform.SelectedText))
 
         End If
     End Sub

@@ -5,11 +5,11 @@ Partial Friend Class frmLddWindow
 	Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Runs only after form_loaded is set, so the caret position is reassigned to itself only once
+    ''' Runs only after form_loaded is set, so the selection is reassigned to itself only once
     ''' the form is fully loaded and never during form construction.
     ''' </summary>
     Private Sub mnuEdit_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEdit.DropDownClosed
-        If form_loaded Then txtEquation.SelectionStart = txtEquation.SelectionStart
+        If form_loaded Then txtEquation.Select(txtEquation.SelectionStart, Len(txtEquation.SelectedText))
     End Sub
 	''' <summary>
 	''' Serves both the menu item and the toolbar button. With no selection the clipboard is handed

@@ -286,9 +286,9 @@ read_number_error:
     End Sub
     Private Sub mnuEdit_DropDownClosed(ByVal sender As Object, ByVal e As EventArgs) Handles mnuEdit.DropDownClosed
         If Not form_loaded Then Exit Sub
-        ' Setting SelectionStart to its own value reapplies the caret position after the menu
+        ' Selecting the selection's own start and length again reapplies it after the menu
         ' closes.
-        txtResult.SelectionStart = txtResult.SelectionStart
+        txtResult.Select(txtResult.SelectionStart, Len(txtResult.SelectedText))
     End Sub
     Private Sub mnuCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCopy.Click, CopyToolStripButton.Click
         Dim copy_string As String = ""

@@ -399,7 +399,7 @@ Partial Friend Class frmSimWindow
 
     Private Sub mnuEdit_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEdit.DropDownClosed
         If form_loaded Then
-            txtEquation.SelectionStart = txtEquation.SelectionStart
+            txtEquation.Select(txtEquation.SelectionStart, Len(txtEquation.SelectedText))
         End If
     End Sub
 

@@ -358,7 +358,7 @@ Partial Friend Class frmSynWindow
     End Sub
 
     Private Sub mnuEdit_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEdit.DropDownClosed
-        If Form_Loaded Then txtEquation.SelectionStart = txtEquation.SelectionStart '(to take care of any windows "ghosting" problem)
+        If Form_Loaded Then txtEquation.Select(txtEquation.SelectionStart, Len(txtEquation.SelectedText)) '(to take care of any windows "ghosting" problem)
     End Sub
 
     ''' <summary>

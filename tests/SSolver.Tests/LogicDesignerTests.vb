@@ -234,6 +234,24 @@ Public Class LogicDesignerTests
         Assert.Empty(Msgs)
     End Sub
 
+    ''' <summary>
+    ''' The Edit menu closes (mnuEdit_DropDownClosed) before its item's Click runs: Copy then takes
+    ''' the text that Select All, or the user over two lines, selected.
+    ''' </summary>
+    <Fact>
+    Public Sub Edit_menu_Copy_takes_the_selection_after_the_menu_closes()
+        Load_Design(AND3_DESIGN)
+        Run("mnuSelectAll_Click", W.mnuSelectAll, EventArgs.Empty)
+        Run("mnuEdit_DropDownClosed", W.mnuEdit, EventArgs.Empty)
+        Run("mnuCopy_Click", W.mnuCopy, EventArgs.Empty)
+        Assert.Equal(W.txtEquation.Text.Replace(vbLf, vbCrLf), Clipboard.GetText())
+        W.txtEquation.Select(W.txtEquation.Text.IndexOf("Input"), 30)
+        Dim two_lines As String = W.txtEquation.SelectedText
+        Run("mnuEdit_DropDownClosed", W.mnuEdit, EventArgs.Empty)
+        Run("mnuCopy_Click", W.mnuCopy, EventArgs.Empty)
+        Assert.Equal(two_lines.Replace(vbLf, vbCrLf), Clipboard.GetText())
+    End Sub
+
     Const AND3_FROM_PARTS As String = "' Y = A & B & C from two 2-input ands" & vbCrLf & "OPTIONS" & vbCrLf & "PARTS and=2 conn_Y" & vbCrLf &
         "NETLIST 1,2 4,3 5" & vbCrLf & "IN_OUT_SIGNALS" & vbCrLf & "A 01010101;" & vbCrLf & "B 00110011;" & vbCrLf & "C 00001111;" & vbCrLf &
         "Y_cmp 00000001;" & vbCrLf & "END_OF_SPEC"

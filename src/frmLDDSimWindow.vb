@@ -481,6 +481,7 @@ Save_error:
 
     ' Flushes any text still pending in the line buffer before the full output is displayed.
     If R.StrBuf_char_count > 0 Then R.StrBuf_All.Append(R.StrBuffer.ToString)
+    txtResult.SelectionLength = 0
     txtResult.Text = R.StrBuf_All.ToString
     txtResult.Focus()
 

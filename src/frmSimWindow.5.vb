@@ -355,6 +355,7 @@ Partial Friend Class frmSimWindow
         If Not (spec.Test_SW Or View_Input_Signals) Then sy_put_line_mgr(Buffer, ProcessingTime(QPC1))
         'move results to output text window
         If Buffer.StrBuf_char_count > 0 Then Buffer.StrBuf_All.Append(Buffer.StrBuffer.ToString)
+        txtResult.SelectionLength = 0
         txtResult.Text = Buffer.StrBuf_All.ToString
         txtResult.Focus()
         'preset selection bar to output variable if netlist twin used in traces

@@ -45,8 +45,8 @@ End Class
 ''' <summary>Go in the simulator window, in this process (it sets the program's globals).</summary>
 <Collection("SSolver globals")>
 Public Class SimulatorWindowTests
-    <Fact>
-    Public Sub Go_in_the_simulator_window_shows_the_simulation()
+    ''' <summary>The simulator window on the majority spec, shown, before its first Go.</summary>
+    Private Shared Function Sim_Window() As frmSimWindow
         Dim spec_file As String = Path.Combine(New_Install(), "majority.txt")
         File.WriteAllText(spec_file, SimulatorTests.Majority_spec)
         Command_Line_App = False
@@ -59,10 +59,36 @@ Public Class SimulatorWindowTests
             Str_Config(CInt(Split(slot, "=")(0))) = Split(slot, "=")(1)
         Next
         Str_Config(34) = spec_file
-        Using form As New frmSimWindow
-            form.Show()
+        Dim form As New frmSimWindow
+        form.Show()
+        Return form
+    End Function
+
+    <Fact>
+    Public Sub Go_in_the_simulator_window_shows_the_simulation()
+        Using form As frmSimWindow = Sim_Window()
             form.cmdDoIt.PerformClick()
             Assert.Contains("output = not (not (A and B) and not (B and C) and not (A and C));", form.txtResult.Text)
+            Assert.Contains("Circuit Output meets the Input specification", form.txtResult.Text)
+            form.Close()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A run again (as circuit zoom "-" starts one) while the focused output box is scrolled down
+    ''' with text selected: under Mono, replacing its text threw ("SimWindow - Object reference not
+    ''' set to an instance of an object") and the run ended in its error handler, which leaves the
+    ''' output's name unselected for the signal probe.
+    ''' </summary>
+    <Fact>
+    Public Sub A_run_with_output_text_selected_redraws_with_no_error()
+        Using form As frmSimWindow = Sim_Window()
+            form.cmdDoIt.PerformClick()
+            form.txtResult.Focus()
+            form.txtResult.Select(40, form.txtResult.TextLength - 40)
+            form.txtResult.ScrollToCaret()
+            Call_Private(form, "cmdDoIt_Click", form.cmdDoIt, EventArgs.Empty)
+            Assert.Equal("output", form.txtResult.SelectedText)
             Assert.Contains("Circuit Output meets the Input specification", form.txtResult.Text)
             form.Close()
         End Using

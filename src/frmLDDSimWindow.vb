@@ -161,7 +161,7 @@ Friend Class frmLDDSimWindow
 
   Private Sub mnuEdit_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEdit.DropDownClosed
     If Not form_loaded Then Exit Sub
-    txtResult.SelectionStart = txtResult.SelectionStart
+    txtResult.Select(txtResult.SelectionStart, Len(txtResult.SelectedText))
   End Sub
 
   Private Sub frmLDDSimWindow_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
@@ -481,6 +481,7 @@ Save_error:
 
     ' Flushes any text still pending in the line buffer before the full output is displayed.
     If R.StrBuf_char_count > 0 Then R.StrBuf_All.Append(R.StrBuffer.ToString)
+    txtResult.SelectionLength = 0
     txtResult.Text = R.StrBuf_All.ToString
     txtResult.Focus()
 

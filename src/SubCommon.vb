@@ -539,7 +539,9 @@ Err1:   Return False
         Else
             PrintDialog1.PrinterSettings.PrintRange = System.Drawing.Printing.PrintRange.AllPages
         End If
+        Dim print_controller As PrintController = PrintDocument1.PrintController    ' the preview may leave its own controller on the document
         PrintPreviewDialog1.ShowDialog()
+        PrintDocument1.PrintController = print_controller
     End Sub
 
     ''' <summary>
@@ -561,9 +563,11 @@ Err1:   Return False
             print_text_selected = rtBox.SelectedText
         End If
 
+        Dim print_controller As PrintController = PrintDocument1.PrintController    ' the dialog may leave its own controller on the document
         If PrintDialog1.ShowDialog() = DialogResult.OK Then     ' Show Print dialog
             PrintDocument1.Print()                  ' calls PrintPage routine
         End If
+        PrintDocument1.PrintController = print_controller
     End Sub
 
     ''' <summary>

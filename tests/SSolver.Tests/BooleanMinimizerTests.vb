@@ -109,4 +109,41 @@ Public Class BooleanMinimizerTests
         close_later.Start()
         Assert.DoesNotContain(" (300) Boolean equations processed", Go(input.ToString, "Minimize"))
     End Sub
+
+    ''' <summary>Runs act once on the first shown form whose caption is title.</summary>
+    Private Shared Sub On_Dialog(title As String, act As Action(Of Form))
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each d As Form In Application.OpenForms
+                                    If d.Visible AndAlso d.Text = title Then
+                                        tm.Stop()
+                                        tm.Dispose()
+                                        act(d)
+                                        Return
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+    End Sub
+
+    <Fact>
+    Public Sub Print_after_Print_Preview_prints_the_page_and_Preview_after_Print_only_previews_it()
+        Go("F = A or B;", "Minimize")
+        Dim f As frmBoolWindow = SSolver.My.MyProject.Forms.frmBoolWindow
+        Dim to_printer As Integer, to_preview As Integer
+        Dim count_page As Drawing.Printing.PrintPageEventHandler = Sub(s, e) If f.PrintDocument1.PrintController.IsPreview Then to_preview += 1 Else to_printer += 1
+        AddHandler f.PrintDocument1.PrintPage, count_page
+        Try
+            On_Dialog(f.PrintPreviewDialog1.Text, Sub(d) d.Close())
+            Call_Private(f, "PrintPreviewToolStripButton_Click", f, EventArgs.Empty)
+            On_Dialog("Print", Sub(d) d.AcceptButton.PerformClick())
+            Call_Private(f, "mnuPrintInput_Click", f, EventArgs.Empty)
+            On_Dialog(f.PrintPreviewDialog1.Text, Sub(d) d.Close())
+            Call_Private(f, "PrintPreviewToolStripButton_Click", f, EventArgs.Empty)
+        Finally
+            RemoveHandler f.PrintDocument1.PrintPage, count_page
+        End Try
+        Assert.Equal(1, to_printer)
+        Assert.Equal(2, to_preview)
+    End Sub
 End Class

@@ -66,6 +66,7 @@ Module SYN_Vis_ok1
             q_key = If(col = Next_column, Next_number_sort, Perm_number_sort(col))
             ' The first pin that differs decides, in this order and in the swapped one.
             If order = 0 Then order = Math.Sign(q_key - p_key)
+            If order > 0 Then Return False
             If swapped_order = 0 Then swapped_order = Math.Sign(Swapped_key(p_key) - Swapped_key(q_key))
             If Not In_SSL_list(col - width, If(col = Next_column, Next_number_dupt, spec.Perm_number_dupt(col)), q_key) Or
                Not In_SSL_list(col, spec.Perm_number_dupt(col - width), p_key) Then Return False

@@ -110,12 +110,15 @@ Public Class BooleanMinimizerTests
         Assert.DoesNotContain(" (300) Boolean equations processed", Go(input.ToString, "Minimize"))
     End Sub
 
-    ''' <summary>Runs act once on the first shown form whose caption is title.</summary>
-    Private Shared Sub On_Dialog(title As String, act As Action(Of Form))
+    ''' <summary>Runs act once on the first shown form whose caption is title, when ready() holds (at most 10 s after it shows).</summary>
+    Private Shared Sub On_Dialog(title As String, act As Action(Of Form), Optional ready As Func(Of Boolean) = Nothing)
         Dim tm As New Timer With {.Interval = 100}
+        Dim until As Date = Date.MaxValue
         AddHandler tm.Tick, Sub()
                                 For Each d As Form In Application.OpenForms
                                     If d.Visible AndAlso d.Text = title Then
+                                        If until = Date.MaxValue Then until = Now.AddSeconds(10)
+                                        If ready IsNot Nothing AndAlso Not ready() AndAlso Now < until Then Return
                                         tm.Stop()
                                         tm.Dispose()
                                         act(d)
@@ -134,11 +137,11 @@ Public Class BooleanMinimizerTests
         Dim count_page As Drawing.Printing.PrintPageEventHandler = Sub(s, e) If f.PrintDocument1.PrintController.IsPreview Then to_preview += 1 Else to_printer += 1
         AddHandler f.PrintDocument1.PrintPage, count_page
         Try
-            On_Dialog(f.PrintPreviewDialog1.Text, Sub(d) d.Close())
+            On_Dialog(f.PrintPreviewDialog1.Text, Sub(d) d.Close(), Function() to_preview >= 1)
             Call_Private(f, "PrintPreviewToolStripButton_Click", f, EventArgs.Empty)
             On_Dialog("Print", Sub(d) d.AcceptButton.PerformClick())
             Call_Private(f, "mnuPrintInput_Click", f, EventArgs.Empty)
-            On_Dialog(f.PrintPreviewDialog1.Text, Sub(d) d.Close())
+            On_Dialog(f.PrintPreviewDialog1.Text, Sub(d) d.Close(), Function() to_preview >= 2)
             Call_Private(f, "PrintPreviewToolStripButton_Click", f, EventArgs.Empty)
         Finally
             RemoveHandler f.PrintDocument1.PrintPage, count_page

@@ -7,20 +7,23 @@ Imports System.Diagnostics
 Friend Module Program_Start
     Friend ReadOnly Repo_root As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", ".."))
 
-    ''' <summary>Copies SSolver/bin into a new folder and returns the install path above it.</summary>
+    ''' <summary>
+    ''' Copies SSolver/bin into a new folder, without the saved settings (SSolver_Config.txt) and Temp/
+    ''' that a start by hand leaves there, and returns the install path above it.
+    ''' </summary>
     Friend Function New_Install() As String
         Dim install As String = Path.Combine(Path.GetTempPath(), "ssolver_test_" & Guid.NewGuid().ToString("N"))
-        Copy_Folder(Path.Combine(Repo_root, "SSolver", "bin"), Path.Combine(install, "SSolver", "bin"))
+        Copy_Folder(Path.Combine(Repo_root, "SSolver", "bin"), Path.Combine(install, "SSolver", "bin"), {"SSolver_Config.txt", "Temp"})
         Return install
     End Function
 
-    Private Sub Copy_Folder(from_dir As String, to_dir As String)
+    Private Sub Copy_Folder(from_dir As String, to_dir As String, Optional leave_out() As String = Nothing)
         Directory.CreateDirectory(to_dir)
         For Each f As String In Directory.GetFiles(from_dir)
-            File.Copy(f, Path.Combine(to_dir, Path.GetFileName(f)))
+            If leave_out Is Nothing OrElse Array.IndexOf(leave_out, Path.GetFileName(f)) < 0 Then File.Copy(f, Path.Combine(to_dir, Path.GetFileName(f)))
         Next
         For Each d As String In Directory.GetDirectories(from_dir)
-            Copy_Folder(d, Path.Combine(to_dir, Path.GetFileName(d)))
+            If leave_out Is Nothing OrElse Array.IndexOf(leave_out, Path.GetFileName(d)) < 0 Then Copy_Folder(d, Path.Combine(to_dir, Path.GetFileName(d)))
         Next
     End Sub
 

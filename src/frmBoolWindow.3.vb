@@ -113,10 +113,12 @@ Partial Friend Class frmBoolWindow
         If Save_Changes_Query() Then Exit Sub
         ' Fills the input pane with a starter specification: a comment line, one equation ended by
         ' ";", and a truth table whose last row ends with ";".
+        txtEquation.SelectionLength = 0
         txtEquation.Text = "" & vbCrLf & "' design comments" & vbCrLf & "" & vbCrLf & " F = A or B;" & vbCrLf & "" & vbCrLf & " A B : F" & vbCrLf & " 0 x   0" & vbCrLf & " x 0   0" & vbCrLf & " 1 1   1;"
         ' Recording the template as the saved baseline means an untouched template never counts as
         ' unsaved changes in Save_Changes_Query.
         Spec_Text_after_Load_or_Save = txtEquation.Text
+        txtResult.SelectionLength = 0
         txtResult.Text = ""
         txtResultText_is_not_Empty = False
         ' Save stays disabled, and output save and print stay off until the next run of cmdDoIt
@@ -179,6 +181,7 @@ ErrorHandler:
         Spec_Text_after_Load_or_Save = txtEquation.Text
         ' Output from the previous specification is cleared, and its save and print actions are
         ' disabled along with Save.
+        txtResult.SelectionLength = 0
         txtResult.Text = ""
         txtResultText_is_not_Empty = False
         SaveToolStripButton.Enabled = False

@@ -392,6 +392,7 @@ ErrorHandler:
             UndoRedoStack(0) = spec.in_str
         End If
 
+        txtEquation.SelectionLength = 0
         txtEquation.Text = "" 'clear any data in the control
         ' Initialize resets the spec record, so the section-found flags must be set after it.
         Call spec.Initialize(apptool.LDD)

@@ -332,6 +332,7 @@ read_number_error:
 
         Call Update__Spec_Text_after_Load_or_Save()
         Me.SaveToolStripButton.Enabled = False : Me.mnuSave.Enabled = False
+        txtResult.SelectionLength = 0
         txtResult.Text = Example_Description & vbLf & "Click " & Chr(34) & "Go" & Chr(34) & " to run this example"
 
         Me.mnuSaveOutput.Enabled = False : Me.mnuPrintOutput.Enabled = False
@@ -499,6 +500,7 @@ Select_Error:
             Rqmts_Spec_File_Name = file_name : Str_Config(76) = Rqmts_Spec_File_Name 'keep track of the original file name
             Call Update__Spec_Text_after_Load_or_Save()
             Me.SaveToolStripButton.Enabled = False : Me.mnuSave.Enabled = False
+            txtResult.SelectionLength = 0
             txtResult.Text = Example_Description & vbLf & "Click " & Chr(34) & "Go" & Chr(34) & " to run this example"
             ' Unlike New, a loaded spec turns output save and print on straight away.
             Me.mnuSaveOutput.Enabled = True : Me.mnuPrintOutput.Enabled = True

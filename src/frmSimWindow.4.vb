@@ -483,9 +483,11 @@ Partial Friend Class frmSimWindow
 
     Private Sub mnuNew_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuNew.Click, NewToolStripButton.Click
         If Not Save_Changes_Query() Then
+            txtEquation.SelectionLength = 0
             txtEquation.Text = vbCrLf & "' simulation comments" & vbCrLf & vbCrLf & "OPTIONS " & vbCrLf & "PARTS     and  output" & vbCrLf & "NETLIST   1,2    3" & vbCrLf & vbCrLf & "IN_OUT_SIGNALS" & vbCrLf & " A  0101;  ' input #1" & vbCrLf & " B  0011;  ' input #2" & vbCrLf & " C  0001;  ' comparison word" & vbCrLf & "END_OF_SPEC"
             Initialize_UndoRedo()
             Spec_Text_after_Load_or_Save = txtEquation.Text
+            txtResult.SelectionLength = 0
             txtResult.Text = ""
             txtResultText_is_not_Empty = False
             SaveToolStripButton.Enabled = False
@@ -547,6 +549,7 @@ openERR:
             If Not Save_Changes_Query() Then
                 txtEquation.LoadFile(file_name, RichTextBoxStreamType.PlainText)
                 Spec_Text_after_Load_or_Save = txtEquation.Text
+                txtResult.SelectionLength = 0
                 txtResult.Text = ""
                 txtResultText_is_not_Empty = False
                 SaveToolStripButton.Enabled = False

@@ -487,6 +487,7 @@ Partial Friend Class frmSynWindow
             Exit Sub 'User requested cancel
         End If
 
+        txtEquation.SelectionLength = 0
         txtEquation.Text = _
             vbNewLine & _
             "' design comments" & vbNewLine & vbNewLine & _
@@ -499,6 +500,7 @@ Partial Friend Class frmSynWindow
             "END_OF_SPEC"
 
         Spec_Text_after_Load_or_Save = txtEquation.Text
+        txtResult.SelectionLength = 0
         txtResult.Text = ""
         TxtResultText_is_not_Empty = False
         SaveToolStripButton.Enabled = False
@@ -569,6 +571,7 @@ CancelOpen:
 
         txtEquation.LoadFile(file_name, RichTextBoxStreamType.PlainText)
         Spec_Text_after_Load_or_Save = txtEquation.Text
+        txtResult.SelectionLength = 0
         txtResult.Text = ""
         TxtResultText_is_not_Empty = False
 

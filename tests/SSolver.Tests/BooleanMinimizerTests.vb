@@ -8,9 +8,9 @@ Imports System.Reflection
 ''' </summary>
 <Collection("SSolver globals")>
 Public Class BooleanMinimizerTests
-    ''' <summary>Sets what SS_Main sets for the window (paths under a new install), fills the input
-    ''' and the options of the Boolean window and presses Go; returns Temp\BEQ_Out.txt.</summary>
-    Friend Shared Function Go(input As String, ParamArray options() As String) As String
+    ''' <summary>Sets what SS_Main sets for the window: paths under a new install, whose bin folder
+    ''' it returns.</summary>
+    Private Shared Function Set_Up_Paths() As String
         Dim bin As String = Path.Combine(New_Install(), "SSolver", "bin")
         Directory.CreateDirectory(Path.Combine(bin, "Temp"))
         App_root = bin
@@ -19,6 +19,13 @@ Public Class BooleanMinimizerTests
         BEQ_Output_File_PathName = Path.Combine(bin, "Temp", "BEQ_Out.txt")
         Espresso_Input_File_PathName = Path.Combine(bin, "Temp", "Espr_Inp.txt")
         Espresso_Output_File_PathName = Path.Combine(bin, "Temp", "Espr_Out.txt")
+        Return bin
+    End Function
+
+    ''' <summary>Sets the paths, fills the input and the options of the Boolean window and presses
+    ''' Go; returns Temp\BEQ_Out.txt.</summary>
+    Friend Shared Function Go(input As String, ParamArray options() As String) As String
+        Set_Up_Paths()
         Dim f As frmBoolWindow = SSolver.My.MyProject.Forms.frmBoolWindow
         f.txtEquation.Text = input
         f.txtEquation.SelectionLength = 0
@@ -148,5 +155,34 @@ Public Class BooleanMinimizerTests
         End Try
         Assert.Equal(1, to_printer)
         Assert.Equal(2, to_preview)
+    End Sub
+
+    ''' <summary>
+    ''' File > New (Ctrl+N, or the New button) while the focused output of Boolean_Examples.txt is
+    ''' scrolled down with its text selected: under Mono, replacing the text threw
+    ''' NullReferenceException and ended the program.
+    ''' </summary>
+    <Fact>
+    Public Sub New_with_a_long_output_selected_shows_the_template()
+        Dim bin As String = Set_Up_Paths()
+        For i As Integer = 0 To 200
+            Str_Config(i) = ""
+        Next
+        For Each slot As String In {"2=True", "3=False", "4=False", "5=True", "6=True", "8=344", "9=False", "10=0", "11=False",
+                                    "81=False", "82=True", "151=0", "152=0", "153=746", "154=700"}
+            Str_Config(CInt(Split(slot, "=")(0))) = Split(slot, "=")(1)
+        Next
+        Str_Config(7) = Path.Combine(bin, "Examples", "Boolean", "Boolean_Examples.txt")
+        Using f As New frmBoolWindow
+            f.Show()
+            Call_Private(f, "cmdDoIt_Click", f.cmdDoIt, EventArgs.Empty)
+            f.txtResult.Focus()
+            f.txtResult.Select(40, f.txtResult.TextLength - 40)
+            f.txtResult.ScrollToCaret()
+            Call_Private(f, "mnuNew_Click", f.mnuNew, EventArgs.Empty)
+            Assert.Contains(" F = A or B;", f.txtEquation.Text)
+            Assert.Equal("", f.txtResult.Text)
+            f.Close()
+        End Using
     End Sub
 End Class

@@ -165,20 +165,13 @@ Public Class BooleanMinimizerTests
     <Fact>
     Public Sub New_with_a_long_output_selected_shows_the_template()
         Dim bin As String = Set_Up_Paths()
-        For i As Integer = 0 To 200
-            Str_Config(i) = ""
-        Next
-        For Each slot As String In {"2=True", "3=False", "4=False", "5=True", "6=True", "8=344", "9=False", "10=0", "11=False",
-                                    "81=False", "82=True", "151=0", "152=0", "153=746", "154=700"}
-            Str_Config(CInt(Split(slot, "=")(0))) = Split(slot, "=")(1)
-        Next
+        Set_Config("2=True", "3=False", "4=False", "5=True", "6=True", "8=344", "9=False", "10=0", "11=False",
+                   "81=False", "82=True", "151=0", "152=0", "153=746", "154=700")
         Str_Config(7) = Path.Combine(bin, "Examples", "Boolean", "Boolean_Examples.txt")
         Using f As New frmBoolWindow
             f.Show()
             Call_Private(f, "cmdDoIt_Click", f.cmdDoIt, EventArgs.Empty)
-            f.txtResult.Focus()
-            f.txtResult.Select(40, f.txtResult.TextLength - 40)
-            f.txtResult.ScrollToCaret()
+            Select_Scrolled_Down(f.txtResult)
             Call_Private(f, "mnuNew_Click", f.mnuNew, EventArgs.Empty)
             Assert.Contains(" F = A or B;", f.txtEquation.Text)
             Assert.Equal("", f.txtResult.Text)

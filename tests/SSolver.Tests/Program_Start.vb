@@ -97,6 +97,23 @@ Friend Module Program_Start
         Return Globals_install
     End Function
 
+    ''' <summary>Empties the program's settings (Str_Config) and sets the "slot=value" entries given.</summary>
+    Friend Sub Set_Config(ParamArray slots() As String)
+        For i As Integer = 0 To 200
+            Str_Config(i) = ""
+        Next
+        For Each slot As String In slots
+            Str_Config(CInt(Split(slot, "=")(0))) = Split(slot, "=")(1)
+        Next
+    End Sub
+
+    ''' <summary>Focuses the box and selects its text from character 40 to the end, scrolled down to it.</summary>
+    Friend Sub Select_Scrolled_Down(box As RichTextBox)
+        box.Focus()
+        box.Select(40, box.TextLength - 40)
+        box.ScrollToCaret()
+    End Sub
+
     ''' <summary>Calls a handler or routine of the program that is not Friend (a Type for a Shared one).</summary>
     Friend Function Call_Private(target As Object, name As String, ParamArray args() As Object) As Object
         Dim t As Type = If(TypeOf target Is Type, CType(target, Type), target.GetType())

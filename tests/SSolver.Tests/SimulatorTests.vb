@@ -51,13 +51,8 @@ Public Class SimulatorWindowTests
         File.WriteAllText(spec_file, SimulatorTests.Majority_spec)
         Command_Line_App = False
         Set_Up_Globals()
-        For i As Integer = 0 To 200
-            Str_Config(i) = ""
-        Next
-        For Each slot As String In {"32=False", "33=4", "35=344", "36=True", "37=False", "38=True", "39=True", "40=True",
-                                    "43=False", "163=0", "164=0", "165=900", "166=700"}
-            Str_Config(CInt(Split(slot, "=")(0))) = Split(slot, "=")(1)
-        Next
+        Set_Config("32=False", "33=4", "35=344", "36=True", "37=False", "38=True", "39=True", "40=True",
+                   "43=False", "163=0", "164=0", "165=900", "166=700")
         Str_Config(34) = spec_file
         Dim form As New frmSimWindow
         form.Show()
@@ -84,9 +79,7 @@ Public Class SimulatorWindowTests
     Public Sub A_run_with_output_text_selected_redraws_with_no_error()
         Using form As frmSimWindow = Sim_Window()
             form.cmdDoIt.PerformClick()
-            form.txtResult.Focus()
-            form.txtResult.Select(40, form.txtResult.TextLength - 40)
-            form.txtResult.ScrollToCaret()
+            Select_Scrolled_Down(form.txtResult)
             Call_Private(form, "cmdDoIt_Click", form.cmdDoIt, EventArgs.Empty)
             Assert.Equal("output", form.txtResult.SelectedText)
             Assert.Contains("Circuit Output meets the Input specification", form.txtResult.Text)

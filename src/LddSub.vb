@@ -47,7 +47,12 @@ Module LddSub
         For ii = 0 To UBound(names_array) - exclude_last_n
             c1 = InStr(names_array(ii), ":")                   ' look for range
             If (c1 >= 1) Then                                  ' expand the range
+                hex_lo = 0
+                hex_hi = -1
                 Extract_signal_name_Header_and_Range(names_array(ii), c1, header_temp, hex_lo, hex_hi, True)
+                If hex_hi < hex_lo Then
+                    Return {""}
+                End If
                 ' A group may hold at most four signals: "d(0:3)" gives 3-0+1 = 4 and passes,
                 ' while "d(0:4)" gives 5 and is rejected.
                 If hex_hi - hex_lo + 1 > 4 Then

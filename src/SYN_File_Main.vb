@@ -304,10 +304,10 @@ Module SYN_File_Main
         For k = 1 To spec.Initial_part_name_count_totl
             'sNK_COUNT_INP_PINS_INITIAL IS INITIALIZED ONCE AND USED TO CALCULATE THE NUMBER OF OUTPUT CONNECTOR INPUTS
             'ALSO USED BY  expand_Netlist
-            Snk_count_inp_pins_initial = Snk_count_inp_pins_initial + (spec.Parts_list_Initial(k).Input_count * spec.Parts_list_Initial(k).Part_count_lo)
+            Snk_count_inp_pins_initial = Snk_count_inp_pins_initial + (spec.Parts_list_Initial(k).Input_count * spec.Parts_list_Initial(k).Part_count_hi)
 
-            ' Each entry is placed Part_count_hi times, while the initial input total above is
-            ' weighted by Part_count_lo. part_depth restarts for every instance.
+            ' Each entry is placed Part_count_hi times, and the initial input total above is
+            ' weighted by Part_count_hi too. part_depth restarts for every instance.
             For i = 1 To spec.Parts_list_Initial(k).Part_count_hi
                 part_depth = 0
                 ' Entries without an MSI name are basic parts: they consume their inputs and are

@@ -169,7 +169,7 @@ Module SYN_File_pts
             ' "-" ends the word here so that in "=2-6" only 2 is read, leaving the dash for the
             ' range check below.
             number_in_string = GET_NEXT_WORD(spec, buff, " ,;:-")
-            If Digits_0_to_9(number_in_string) Then
+            If Digits_0_to_9(number_in_string) AndAlso Trim(number_in_string) <> "" Then
                 If Part_buffer.Part_count_op = "=" Then
                     Part_buffer.Part_count_hi = CInt(number_in_string)
                     Part_buffer.Part_count_lo = Part_buffer.Part_count_hi

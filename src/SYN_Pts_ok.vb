@@ -159,10 +159,11 @@ Module SYN_Pts_ok
                 ' and in ckt_Pt_count_total_primitive for the candidate, counting inverters only
                 ' in simple mode. The candidate is rejected if the solution total is smaller.
                 If SSL_found Then
+                    sslX1 = 0
                     For j = 1 To Solution_part_count_Q(i)
                         If spec.Solution_SIMPLE_SW Or Solution_part_list_Q(i, j).Primitive <> 3 Then sslX1 += Solution_part_list_Q(i, j).Input_count
                     Next j
-                    Dim ckt_Pt_count_total_primitive As Int32
+                    Dim ckt_Pt_count_total_primitive As Int32 = 0
                     For j = 1 To spec.Part_count_totl
                         If spec.Solution_SIMPLE_SW Or spec.Parts_list(j).Primitive <> 3 Then ckt_Pt_count_total_primitive += spec.Parts_list(j).Input_count
                     Next j
@@ -310,10 +311,9 @@ Catch_Section:
 
         Snk_count_totl_minus_1 = spec.Snk_count_totl - 1
         Src_count_active = spec.Xstim_count + spec.Part_count_totl
-        ' When this sum is formed, Inverter_count_totl still holds its value from before the
-        ' assignment on the next line.
-        SSL_Src_count_max = 2 * (spec.Xstim_count + spec.Part_count_totl - Inverter_count_totl) + 4  'includes actual inverter count + all possible E-ranges
+        ' Inverter_count_totl is updated for this parts list before the sum is formed.
         Inverter_count_totl = spec.Parts_List_Primitive_count(3, 0) 'THIS value can change during permutation in the PL case
+        SSL_Src_count_max = 2 * (spec.Xstim_count + spec.Part_count_totl - Inverter_count_totl) + 4  'includes actual inverter count + all possible E-ranges
 
         ' Set only for a sequential circuit that has at least one flip-flop.
         Sequential_Circuit_with_DFFs = spec.Sequential_Circuit And spec.dff_count(0) > 0

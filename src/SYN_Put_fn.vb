@@ -238,7 +238,7 @@ Module SYN_Put_fn
     ''' </summary>
     Friend Function Part_Name_plus_Input_count(ByRef name_ As String, ByRef logic_class As Integer, ByRef input_count As Integer) As String
         If logic_class = 2 And input_count > 2 Then
-            Part_Name_plus_Input_count = RTrim(name_ & CStr(input_count))
+            Part_Name_plus_Input_count = RTrim(name_) & CStr(input_count)
         Else
             Part_Name_plus_Input_count = RTrim(name_)
         End If

@@ -300,8 +300,8 @@ Module SYN_Sim
     ''' </summary>
     Dim result_bin As String = ""
     ''' <summary>
-    ''' Set by the first ALU sub-part when any operand or select bit is not a clean L0 or L1; all
-    ''' ten sub-parts then output Lx.
+    ''' Set by the first ALU sub-part when any operand or select bit is not a clean L0 or L1, or
+    ''' when a division or remainder has a zero divisor; all ten sub-parts then output Lx.
     ''' </summary>
     Dim x_found As Boolean = False
 
@@ -1499,9 +1499,9 @@ Next_i:     '*******************************************************************
                         Case 9
                             ' Integer division truncates toward zero and Mod takes the sign of A,
                             ' so A = -7 and B = 2 give -3 and -1.
-                            F = A \ B
+                            If B = 0 Then x_found = True Else F = A \ B
                         Case 10
-                            F = A Mod B
+                            If B = 0 Then x_found = True Else F = A Mod B
                         Case 11
                             ' Not on the signed value complements all its bits, so A = 5 gives -6,
                             ' which becomes 250 below.

@@ -18,6 +18,16 @@ Public Class PartsLibraryTests
         Assert.Contains("illegal part type ""LS999""", out)
     End Sub
 
+    ''' <summary>ALU8 select 9 (A \ B) with B all at L: its outputs are x, where the division threw
+    ''' and the batch run stopped at its error box.</summary>
+    <Fact>
+    Public Sub ALU8_division_by_zero_gives_x()
+        Dim out As String = Run_Batch("sim", "OPTIONS  WAVEFORM_1" & vbLf & "PARTS    ALU8  output" & vbLf &
+            "NETLIST  1,L,L,L,L,L,L,L,L,L,L,L,L,L,L,L,H,L,L,H  2" & vbLf & "IN_OUT_SIGNALS" & vbLf &
+            " A 01;" & vbLf & " Y xx;" & vbLf & "END_OF_SPEC" & vbLf)
+        Assert.Matches("output +xx; +output bits", out)
+    End Sub
+
     <Fact>
     Public Sub LS138_decodes_its_select_inputs_while_enabled()
         Dim out As String = Run_Batch("sim", "PARTS    LS138  output" & vbLf &

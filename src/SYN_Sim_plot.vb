@@ -184,9 +184,9 @@ Module SYN_Sim_plot
                 Extract_signal_name_Header_and_Range(spec.Output_conn_name, colon, th_pin_string, start_num, end_num, False)
             End If
             If spec.Expand_Hex And spec.Output_conn_input_count > 1 Then
-                ' In expanded mode each bit prints as header(i). Len(CStr(end_num)) allows for the
-                ' widest index.
-                namelenx = Len(th_pin_string & "()") + Len(CStr(end_num))
+                ' In expanded mode each bit prints as header(i), with i from 0 to
+                ' Output_conn_input_count - 1, so the widest index is the last one.
+                namelenx = Len(th_pin_string & "()") + Len(CStr(spec.Output_conn_input_count - 1))
             ElseIf spec.Output_conn_input_count > 1 And end_num = 0 Then
                 ' With no range end, the label is built as it prints. For example, header "Q" with
                 ' 8 inputs gives "Q(0:7)", which is 6 characters.
@@ -653,7 +653,7 @@ Module SYN_Sim_plot
                         ' mode prints one trace per group, at the last member before the group
                         ' name changes.
                         Print_Signal_Name_and_Waveform(spec, buff, spec.Source(Xstim_sort_order(pp)).Name_, Xstim_sort_order(pp), Xstim_sort_order(pp), spec.Source(Xstim_sort_order(pp)).Vector, adjust_index, psn_inx)
-                    ElseIf pp = spec.xstimLast OrElse spec.Source(pp).Group_Name <> spec.Source(pp + 1).Group_Name Then
+                    ElseIf pp = spec.xstimLast OrElse spec.Source(Xstim_sort_order(pp)).Group_Name <> spec.Source(Xstim_sort_order(pp + 1)).Group_Name Then
                         'Print only one signal from a group of signals that start at bit 0.
                         Print_Signal_Name_and_Waveform(spec, buff, spec.Source(Xstim_sort_order(pp)).Group_Name, Xstim_sort_order(pp), Xstim_sort_order(pp), spec.Source(Xstim_sort_order(pp)).Vector, adjust_index, psn_inx)
                     End If

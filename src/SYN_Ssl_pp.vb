@@ -235,7 +235,7 @@ Module SYN_Ssl_pp
                         If (SYN_Globals_h.SSL_sort_list(i_src + end_pin + k, 1) <=
                          SYN_Globals_h.SSL_sort_list(i_src + end_pin + k - 1, 2)) _
                         Or _
-                        SYN_Globals_h.SSL_sort_list(i_src + end_pin + k - 1, 2) = 0 _
+                        SYN_Globals_h.SSL_base_list(i_src + end_pin + k - 1, 2) = 0 _
                         Then
                             ' Just A-N-D these conditions
 

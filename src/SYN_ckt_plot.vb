@@ -152,7 +152,11 @@ Partial Module SYN_Ckt_plot
             ' of index - 3. For example, index 9 gives "6", length 1.
             For increm = 0 To .Output_conn_input_count - 1
                 If .Output_conn_input_numbers(increm) <= .xstimLast Then
-                    templength = Len(Netlist_name(.Output_conn_input_numbers(increm)))
+                    If (.NETLIST_Section_SIM_or_SYN_rerun_or_Filter_netlist = False) Then
+                        templength = Len(Netlist_name(Xstim_sort_order(.Output_conn_input_numbers(increm))))
+                    Else
+                        templength = Len(Netlist_name(.Output_conn_input_numbers(increm)))
+                    End If
                     Max_netname_length_inputs = Maximize(Max_netname_length_inputs, templength)
                 Else
                     templength = Len(CStr(.Output_conn_input_numbers(increm) - 3))
@@ -885,9 +889,9 @@ ErrHandler:
                 ' brings unresolved markers with it.
                 If InStr(Boolean_expression(increm), "//") = 0 Then
                     For increm2 = spec.Xstim_count + 1 To spec.Xstim_count + spec.Part_count_totl
-                        If InStr(Boolean_expression(increm2), "//" & increm) <> 0 Then
-                            Boolean_expression(increm2) = Replace(Boolean_expression(increm2), "//" & increm, _
-                                                                    Boolean_expression(increm))
+                        If Regex.IsMatch(Boolean_expression(increm2), "//" & increm & "(?!\d)") Then
+                            Boolean_expression(increm2) = Regex.Replace(Boolean_expression(increm2), "//" & increm & "(?!\d)", _
+                                                                    Boolean_expression(increm).Replace("$", "$$"))
                             cont_flag = True
                             'it is a Boolean part which will substitute into another Boolean part
                         End If

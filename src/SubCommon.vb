@@ -350,14 +350,15 @@ Err1:   MsgBox("Open HelpFile error: " & Err.Description)
 
     ''' <summary>
     ''' Each blank slot among the first nine pulls all later slots of the list up by one. The tenth
-    ''' slot is left holding its value.
+    ''' slot is then blanked.
     ''' </summary>
     Friend Sub Flush_Empty_Docs(doc_start As Integer)
-        For j As Integer = doc_start To doc_start + 9 - 1
+        For j As Integer = doc_start + 9 - 1 To doc_start Step -1
             If Str_Config(j) = "" Then
                 For k As Integer = j To doc_start + 9 - 1
                     Str_Config(k) = Str_Config(k + 1)
                 Next k
+                Str_Config(doc_start + 9) = ""
             End If
         Next j
     End Sub
@@ -496,6 +497,7 @@ Err1:   Return False
                 frm.Text = " " & app & " - " & file_path & Rd_only(file_path)
             End If
             gr.Dispose()
+            fntArial.Dispose()
         Else            ' no file name
             frm.Text = " " & app
         End If
@@ -558,9 +560,9 @@ Err1:   Return False
         PrintDialog1.AllowSelection = rtBox.SelectionLength > 0
         PrintDialog1.AllowSomePages = True
         print_text_all = rtBox.Text
+        print_text_selected = rtBox.SelectedText
         If rtBox.SelectionLength >= SelectionLength_Min Then
             PrintDialog1.PrinterSettings.PrintRange = System.Drawing.Printing.PrintRange.Selection
-            print_text_selected = rtBox.SelectedText
         End If
 
         Dim print_controller As PrintController = PrintDocument1.PrintController    ' the dialog may leave its own controller on the document
@@ -630,9 +632,9 @@ Err1:   Return False
 
         charFrom += charsFit            ' move past printed text
 
-        ' A page range stops by page number once ToPage is reached; other ranges stop when all
+        ' A page range stops once ToPage is reached or all text is consumed; other ranges stop when all
         ' text is consumed. Resetting charFrom lets the next job start from the beginning.
-        If (PrintDialog1.PrinterSettings.PrintRange = PrintRange.SomePages And page_count < PrintDialog1.PrinterSettings.ToPage) Or
+        If (PrintDialog1.PrinterSettings.PrintRange = PrintRange.SomePages And page_count < PrintDialog1.PrinterSettings.ToPage And charFrom < currentText.Length) Or
         (PrintDialog1.PrinterSettings.PrintRange <> PrintRange.SomePages And charFrom < currentText.Length) Then
             e.HasMorePages = True
         Else

@@ -322,6 +322,7 @@ Module SubMain
             Exit Sub
 ' Handler for the whole sub. A message is shown only when an error number is set.
 err_h:      If Err.Number > 0 Then MsgBox("Sub Main error: " & Err.Number & " " & Err.Description)
+            If Command_Line_App And sy_Output_FileNumber > 0 Then FileClose(sy_Output_FileNumber)
     End Sub
 
     ''' <summary>
@@ -371,6 +372,7 @@ err_h:      If Err.Number > 0 Then MsgBox("Sub Main error: " & Err.Number & " " 
 
         ' process file names array
         For cnt = 0 To arraysize
+            If 36 + Macro_Load_Number >= UBound(Part_Info_Array) Then Exit For
 
             ' read the file into a list of single phrases in a python style array
             ReadFile(Filenames_array(cnt), Vector_Pin_Index, [paramArray])
@@ -597,6 +599,7 @@ err_h:      MsgBox("Version_check Error: " & Err.Description)
 
         Exit Sub
 err_h:
+        If file_no > 0 Then FileClose(file_no)
 
     End Sub
 

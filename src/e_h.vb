@@ -161,7 +161,7 @@ Module e_h
 
     Friend Logic_class_type_image() As String = {"no_class", "wire", "logic_gate", _
                                                  "oscil", "", "", "", "", "", "", _
-                                                 "d_ff", "MSI"}
+                                                 "d_ff", "Memory", "MSI"}
 
     ''' <summary>
     ''' Indexed by Pin_name_type, from tbd_pin = 0 to k_pin = 6.

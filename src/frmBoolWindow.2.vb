@@ -304,7 +304,7 @@ Partial Friend Class frmBoolWindow
         If cmdDoIt.Enabled = True Then          'can only save of you DID the analysis ie pressed CREATE button
             cancel_closing_setting = Save_Changes_Query()
             If cancel_closing_setting = False Then Save_Config()
-            RemoveHandler txtEquation.LinkClicked, AddressOf Link_Clicked
+            If cancel_closing_setting = False Then RemoveHandler txtEquation.LinkClicked, AddressOf Link_Clicked
         Else
             cancel_closing_setting = True
             spec.Fall_thru_and_Terminate = True

@@ -18,7 +18,9 @@ Partial Friend Class frmBoolWindow
             mnuSelectAll.Enabled = True
 
         ElseIf txtResult_InFocus Then
+            mnuCut.Enabled = False
             mnuCopy.Enabled = txtResult.SelectionLength > 0
+            mnuPaste.Enabled = False
             mnuSelectAll.Enabled = True
 
         Else
@@ -108,7 +110,7 @@ Partial Friend Class frmBoolWindow
         menu_OpenFile(CD)
     End Sub
     Private Sub mnuNew_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuNew.Click, NewToolStripButton.Click
-        ' Save_Changes_Query returns True only when the user cancels, so New stops before touching
+        ' Save_Changes_Query returns True when the user cancels or the save does not complete, so New stops before touching
         ' the text.
         If Save_Changes_Query() Then Exit Sub
         ' Fills the input pane with a starter specification: a comment line, one equation ended by
@@ -215,7 +217,7 @@ ErrorHandler:
 ErrorHandler:
         ' On failure, the read-only attribute of the target file is checked so the user gets a
         ' specific message instead of the raw error text.
-        If (GetAttr((Rqmts_Spec_File_Name)) And vbReadOnly) = vbReadOnly Then
+        If System.IO.File.Exists(Rqmts_Spec_File_Name) AndAlso (GetAttr((Rqmts_Spec_File_Name)) And vbReadOnly) = vbReadOnly Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)
@@ -250,7 +252,7 @@ ErrorHandler:
         Add_Recent_Doc((Rqmts_Spec_File_Name), (Recent_Doc_Start))
         Exit Sub
 ErrorHandler:
-        If (GetAttr((CommonDialog1Save.FileName)) And vbReadOnly) = vbReadOnly Then
+        If System.IO.File.Exists(CommonDialog1Save.FileName) AndAlso (GetAttr((CommonDialog1Save.FileName)) And vbReadOnly) = vbReadOnly Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)
@@ -273,7 +275,7 @@ ErrorHandler:
         txtResult.SaveFile(CommonDialog1Save.FileName, RichTextBoxStreamType.PlainText)
         Exit Sub
 ErrorHandler:
-        If (GetAttr((CommonDialog1Save.FileName)) And vbReadOnly) = vbReadOnly Then
+        If System.IO.File.Exists(CommonDialog1Save.FileName) AndAlso (GetAttr((CommonDialog1Save.FileName)) And vbReadOnly) = vbReadOnly Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)
@@ -356,7 +358,7 @@ ErrorHandler:
     ''' </summary>
     Private Sub txtOutFormat_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtOutFormat.TextChanged
         Dim Var As Integer
-        If IsNumeric(txtOutFormat.Text) Then
+        If IsNumeric(txtOutFormat.Text) AndAlso Math.Abs(CDbl(txtOutFormat.Text)) <= Integer.MaxValue Then
             Var = CInt(txtOutFormat.Text)
             If Var >= 0 And Var <= 3 Then
                 bq_OUTPUT_FORMAT = Var
@@ -600,9 +602,9 @@ ErrorHandler:
         cmdDoIt.BackColor = System.Drawing.Color.FromArgb(CType(0, System.Byte), CType(255, System.Byte), CType(0, System.Byte))
     End Sub
     ''' <summary>
-    ''' Returns True only when the user picks Cancel, which tells the caller to stop. Both Yes and
-    ''' No return False. Yes first runs the normal Save path, which falls back to Save As when there
-    ''' is no file name yet.
+    ''' Returns True when the user picks Cancel, or when a chosen save does not complete, which tells
+    ''' the caller to stop. No returns False, and so does Yes once the save completes. Yes first runs
+    ''' the normal Save path, which falls back to Save As when there is no file name yet.
     ''' </summary>
     Private Function Save_Changes_Query() As Boolean
         Dim msg As Short
@@ -613,6 +615,10 @@ ErrorHandler:
             msg = MsgBox("Save changes to Input Equations?", MsgBoxStyle.YesNoCancel, " Boolean")
             If msg = MsgBoxResult.Yes Then
                 mnuSave_Click(mnuSave, New System.EventArgs())
+                If Spec_Text_after_Load_or_Save <> txtEquation.Text Then
+                    Save_Changes_Query = True
+                    Exit Function
+                End If
             ElseIf msg = MsgBoxResult.Cancel Then
                 Save_Changes_Query = True
                 Exit Function

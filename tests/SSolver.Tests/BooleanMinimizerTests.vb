@@ -178,4 +178,24 @@ Public Class BooleanMinimizerTests
             f.Close()
         End Using
     End Sub
+
+    ''' <summary>File > New on edited equations, Yes to saving them, then Cancel in Save As: the
+    ''' edits stay, where New went on and replaced them with its template.</summary>
+    <Fact>
+    Public Sub New_keeps_the_edits_when_their_Save_As_is_cancelled()
+        Set_Up_Paths()
+        Set_Config("2=True", "3=False", "4=False", "5=True", "6=True", "7=", "8=344", "9=False", "10=0", "11=False",
+                   "81=False", "82=True", "151=0", "152=0", "153=746", "154=700")
+        Dim answer As Func(Of String, Action(Of Form)) = Function(button) Sub(d) d.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
+        Using f As New frmBoolWindow
+            f.Show()
+            f.txtEquation.Text = "F = A and B;"
+            On_Dialog(" Boolean", answer("Yes"))
+            On_Dialog("Save As", Sub(d) d.CancelButton.PerformClick())
+            Call_Private(f, "mnuNew_Click", f.mnuNew, EventArgs.Empty)
+            Assert.Equal("F = A and B;", f.txtEquation.Text)
+            On_Dialog(" Boolean", answer("No"))
+            f.Close()
+        End Using
+    End Sub
 End Class

@@ -235,7 +235,7 @@ Friend Class frmLDDSimWindow
 Save_error:
     ' The read-only attribute of the chosen file picks the message shown; any other error shows
     ' its description.
-    If GetAttr(CommonDialog1Save.FileName) And FileAttribute.ReadOnly Then
+    If System.IO.File.Exists(file_name) AndAlso (GetAttr(file_name) And FileAttribute.ReadOnly) Then
       MsgBox("File is Read-Only")
     Else
       MsgBox("Save Error: " & Err.Description)

@@ -79,10 +79,10 @@ Friend Class frmLddSignals
                 Exit Sub
             End If
             Dim osc_ok As Boolean = False
-            ' IsNumeric guards the CInt calls. CInt rounds, so "4.4" becomes 4 and passes, "2.5"
-            ' becomes 2 and passes, and "3" fails.
-            If IsNumeric(Lines_Array(0)) Then If CInt(Lines_Array(0)) = 2 Or _
-           CInt(Lines_Array(0)) = 4 Or CInt(Lines_Array(0)) = 6 Or CInt(Lines_Array(0)) = 8 Then osc_ok = True
+            ' IsNumeric guards the CInt calls. A fractional value such as "4.4" fails, and "3"
+            ' fails.
+            If IsNumeric(Lines_Array(0)) Then If CDbl(Lines_Array(0)) = Int(CDbl(Lines_Array(0))) And (CInt(Lines_Array(0)) = 2 Or _
+           CInt(Lines_Array(0)) = 4 Or CInt(Lines_Array(0)) = 6 Or CInt(Lines_Array(0)) = 8) Then osc_ok = True
             If osc_ok = False Then
                 MsgBox("  Period number must be 2, 4, 6 or 8")
                 Exit Sub
@@ -193,26 +193,27 @@ Friend Class frmLddSignals
 
     Private Sub txtSignals_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSignals.TextChanged
         If Text <> " Edit Block Name" Then
-            ' The two backspaces act at the caret, which right after the second character of the
-            ' pair was typed sits just behind the pair, so the pair is erased.
+            ' The pair is located in the text and removed wherever it sits, whether it was typed
+            ' or pasted.
             If InStr(txtSignals.Text, "//") >= 1 Then
                 MsgBox("""//" & is_not_allwd)
-                My.Computer.Keyboard.SendKeys(vbBack)
-                My.Computer.Keyboard.SendKeys(vbBack)
+                Dim pos_slash As Integer = InStr(txtSignals.Text, "//")
+                txtSignals.Select(pos_slash - 1, 2) : txtSignals.SelectedText = ""
             End If
             If InStr(txtSignals.Text, "--") >= 1 Then
                 MsgBox("""--" & is_not_allwd)
-                My.Computer.Keyboard.SendKeys(vbBack)
-                My.Computer.Keyboard.SendKeys(vbBack)
+                Dim pos_dash As Integer = InStr(txtSignals.Text, "--")
+                txtSignals.Select(pos_dash - 1, 2) : txtSignals.SelectedText = ""
             End If
         End If
         If Text = " Rename Signals" Then
             Dim Lines_Array() As String = Split_String_to_Array((txtSignals.Text))
-            ' Only the last line, the output signal name, is checked for "=", and one backspace
-            ' erases it.
+            ' Only the last line, the output signal name, is checked for "=", and the last "=" in
+            ' the text, which lies in that line, is removed.
             If InStr(Lines_Array(UBound(Lines_Array)), "=") >= 1 Then
                 MsgBox("""=" & """" & " is not allowed in the Output Signal name")
-                My.Computer.Keyboard.SendKeys(vbBack)
+                Dim pos_equal As Integer = InStrRev(txtSignals.Text, "=")
+                txtSignals.Select(pos_equal - 1, 1) : txtSignals.SelectedText = ""
             End If
         End If
 

@@ -361,7 +361,7 @@ Friend Class frmLddSimWaveforms
                 pos = InStr(DataWaveform_without_spaces, rf_error_sequence(i), CompareMethod.Text)
 
                 If pos >= 1 Then
-                    LDD_Signal_error_Highlight(pos - 1, 2)
+                    LDD_Signal_error_Highlight(Unstripped_Index(pos), 2)
                     MsgBox("""" & rf_error_sequence(i) & """ sequence is not allowed")
                     errors_added_here = True
                 End If
@@ -375,7 +375,7 @@ Friend Class frmLddSimWaveforms
                 first_char = LCase(Strings.Left(wavlist(i), 1))
 
                 If first_char = "r" Or first_char = "f" Or first_char = "/" Or first_char = "\" Then
-                    pos = InStr(txtWaveform.Text, first_char, CompareMethod.Text)
+                    pos = InStr(txtWaveform.GetFirstCharIndexFromLine(i) + 1, txtWaveform.Text, first_char, CompareMethod.Text)
                     LDD_Signal_error_Highlight(pos - 1, 1)
                     MsgBox("Waveform cannot begin with ""r"" or ""f""")
                     errors_added_here = True
@@ -435,7 +435,7 @@ Friend Class frmLddSimWaveforms
         End If
         'this lines is check whether points was added or deleted in the LddWindow waveforms during EDIT WAVEFORM Popup form visivility
 
-        If initial_vectors = DataWaveform Then
+        If Replace(initial_vectors, vbLf, ".") = DataWaveform Then
 
             ' Button.ToString ends with the button's Text, so its last two characters are "OK"
             ' only for the OK button; Apply ends in "ly".
@@ -461,7 +461,7 @@ Friend Class frmLddSimWaveforms
 
         DataWaveform = txtWaveform.Text
         DataWaveform = Replace(DataWaveform, vbLf, ".")
-        DataWaveform = Replace_Multiple(DataWaveform, "..", ".")
+        DataWaveform = DataWaveform.TrimEnd("."c)
 
         If Strings.Right(DataWaveform, 1) = "." Then
             DataWaveform = Strings.Left(DataWaveform, Len(DataWaveform) - 1)
@@ -515,6 +515,23 @@ Friend Class frmLddSimWaveforms
         txtWaveform.SelectionLength = num_chars
 
     End Sub
+
+    ''' <summary>
+    ''' Zero-based index in txtWaveform.Text of the character at one-based position stripped_pos of
+    ''' the same text with its spaces removed.
+    ''' </summary>
+    Private Function Unstripped_Index(ByVal stripped_pos As Integer) As Integer
+        Dim k As Integer = 0
+        Dim wave_text As String = txtWaveform.Text
+        Do While k < Len(wave_text)
+            k = k + 1
+            If Mid(wave_text, k, 1) <> " " Then
+                stripped_pos = stripped_pos - 1
+                If stripped_pos = 0 Then Exit Do
+            End If
+        Loop
+        Return k - 1
+    End Function
 
     ''' <summary>
     ''' Records which box was last right-clicked; the context menu handlers use it instead of the

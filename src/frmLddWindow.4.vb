@@ -242,6 +242,7 @@ Load_Err:
     Friend Sub Options_Spec_Update(ByVal options As String) 'If Options section change and then section order re-arranged
         Dim start_of_PARTS As Integer
         start_of_PARTS = InStr(spec.in_str, "PARTS")
+        If start_of_PARTS = 0 Then Exit Sub
         spec.in_str = spec_COMMENTS & vbCrLf & RTrim("OPTIONS " & options) & vbCrLf & Mid$(spec.in_str, start_of_PARTS)
         Scan_spec_Section_Data()
         Draw_Circuit(False, True)
@@ -253,8 +254,9 @@ Load_Err:
     ''' </summary>
     Private Sub mnuSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSave.Click, SaveToolStripButton.Click
         On Error GoTo Save_Err
+        Dim fnum As Integer
         If Rqmts_Spec_File_Name <> "" Then
-            Dim fnum As Integer = FreeFile()
+            fnum = FreeFile()
             FileOpen(fnum, Rqmts_Spec_File_Name, OpenMode.Output)
             PrintLine(fnum, spec.in_str)
             FileClose(fnum)
@@ -267,9 +269,10 @@ Load_Err:
         Exit Sub
 
 Save_Err:
+        If fnum <> 0 Then FileClose(fnum)
         ' On error the file's attributes are read to tell a read-only file apart from other
         ' failures.
-        If GetAttr(Rqmts_Spec_File_Name) And FileAttribute.ReadOnly Then
+        If System.IO.File.Exists(Rqmts_Spec_File_Name) AndAlso (GetAttr(Rqmts_Spec_File_Name) And FileAttribute.ReadOnly) Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)
@@ -307,7 +310,8 @@ Save_Err:
         Exit Sub
 
 Save_Err:
-        If GetAttr(CommonDialog1Save.FileName) And FileAttribute.ReadOnly Then
+        If fnum <> 0 Then FileClose(fnum)
+        If System.IO.File.Exists(CommonDialog1Save.FileName) AndAlso (GetAttr(CommonDialog1Save.FileName) And FileAttribute.ReadOnly) Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)

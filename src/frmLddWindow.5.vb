@@ -259,7 +259,7 @@ Partial Class frmLddWindow
         If UBWords_change > 0 Then
             ' The vector of entry 0 with spaces, line breaks and semicolons removed gives the
             ' vector length; each added entry gets that many "0" characters.
-            Dim comps_len As Integer = Len(Replace(Replace(Replace(Replace(spec_IN_OUT_SIGNALS_vector_array(0), " ", ""), vbLf, ""), vbCrLf, ""), ";", ""))
+            Dim comps_len As Integer = Len(Replace(Replace(Replace(Replace(spec_IN_OUT_SIGNALS_vector_array(0), " ", ""), vbCrLf, ""), vbLf, ""), ";", ""))
             Dim EndZerosStr As String = New String("0", comps_len)
 
             For i = UBound(spec_IN_OUT_SIGNALS_vector_array) - UBWords_change + 1 To UBound(spec_IN_OUT_SIGNALS_vector_array)
@@ -474,7 +474,7 @@ Partial Class frmLddWindow
             Next
 
             'set any vectors not in spec_IN_OUT_SIGNALS_vector_array to zeros.
-            Dim bdash_len As Integer = Len(Replace(Replace(Replace(Replace(spec_IN_OUT_SIGNALS_vector_array(0), " ", ""), Chr(10), ""), vbCrLf, ""), ";", ""))
+            Dim bdash_len As Integer = Len(Replace(Replace(Replace(Replace(spec_IN_OUT_SIGNALS_vector_array(0), " ", ""), vbCrLf, ""), Chr(10), ""), ";", ""))
             bdash_str = New String("0", bdash_len)
 
             ReDim Preserve spec_IN_OUT_SIGNALS_vector_array(UBound(names_array))

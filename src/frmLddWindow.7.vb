@@ -404,7 +404,7 @@ Modified:
 		If jcount <> 0 Then
 			'Add additional part(s) to the list
 
-			If part_qty >= 2 Then
+			If part_qty >= 2 And (part_and_thru_xnor_flg Or part_dff_flg) Then
 				ReDim Preserve spec_PARTS_array(UBound(spec_PARTS_array) + part_qty - 1)
 				For i = UBound(spec_PARTS_array) - part_qty + 1 To part_number_base + 1 Step (-1)
 					spec_PARTS_array(i + part_qty - 1) = spec_PARTS_array(i)

@@ -64,7 +64,8 @@ Partial Friend Class frmOptions
     Private Sub ButtonOK_Click(sender As Object, e As EventArgs) Handles ButtonOK.Click
         ' On a failed check the method exits before DialogResult is set, so the dialog stays open
         ' with nothing saved.
-        If Not (IsNumeric(txtSpaces.Text) AndAlso CInt(txtSpaces.Text) > 0) Then
+        Dim tabSpaces As Integer
+        If Not (Integer.TryParse(txtSpaces.Text, tabSpaces) AndAlso tabSpaces > 0) Then
             MsgBox("Please enter a positive integer for Tab size")
             Exit Sub
         End If

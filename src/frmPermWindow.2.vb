@@ -210,7 +210,7 @@ Select_Error:
             ' that count becomes the base; a file with 6 numbers gives base 6.
             Call Read_NumberFile(temp_path, read_error)
 
-            If PERM_Option_NumberFile Then
+            If PERM_Option_NumberFile And Not read_error Then
                 txtPermBase.Text = CStr(NumberFile_Line_count)
             End If
 
@@ -421,7 +421,7 @@ Select_Error:
                 ' A readable number file replaces the base with its line count. A missing one
                 ' clears the path in both the variable and slot 72.
                 Call Read_NumberFile(NumberFile_Path, read_error)
-                If cbNumberFile.Checked Then txtPermBase.Text = CStr(NumberFile_Line_count)
+                If cbNumberFile.Checked And Not read_error Then txtPermBase.Text = CStr(NumberFile_Line_count)
             Else
                 NumberFile_Path = "" : Str_Config(72) = ""
             End If
@@ -433,11 +433,11 @@ Select_Error:
                 temp_data = xa(i)
 
                 If i = (m + 11) And IsNumeric(temp_data) And Not cbNumberFile.Checked Then
-                    If CInt(temp_data) >= 1 And CInt(temp_data) <= 999 Then
+                    If CDbl(temp_data) >= 1 And CDbl(temp_data) <= 999 Then
                         txtPermBase.Text = temp_data : txtPermBase_saved = temp_data
                     End If
                 ElseIf i = m + 12 And IsNumeric(temp_data) Then
-                    If CInt(temp_data) >= 1 And CInt(temp_data) <= 99 Then
+                    If CDbl(temp_data) >= 1 And CDbl(temp_data) <= 99 Then
                         txtPermWidth.Text = temp_data
                     End If
                 ElseIf i = m + 13 Then
@@ -547,11 +547,13 @@ Select_Error:
         ' OpenMode.Output overwrites an existing file. FreeFile supplies an unused file number,
         ' which FileClose releases.
         ln = FreeFile() : FileOpen(ln, file_name, OpenMode.Output)
-        For i = 1 To UBound(xa)
-            PrintLine(ln, xa(i))
-        Next i
-
-        FileClose(ln)  'End of save file
+        Try
+            For i = 1 To UBound(xa)
+                PrintLine(ln, xa(i))
+            Next i
+        Finally
+            FileClose(ln)  'End of save file
+        End Try
 
     End Sub
 
@@ -574,7 +576,7 @@ Select_Error:
 Save_Error:
 
         ' Read-only files get their own message; other errors show the runtime description.
-        If (GetAttr(Rqmts_Spec_File_Name) And FileAttribute.ReadOnly) = FileAttribute.ReadOnly Then
+        If System.IO.File.Exists(Rqmts_Spec_File_Name) AndAlso (GetAttr(Rqmts_Spec_File_Name) And FileAttribute.ReadOnly) = FileAttribute.ReadOnly Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)
@@ -610,7 +612,7 @@ Save_Error:
 
 Save_Error:
 
-        If (GetAttr(CommonDialog1Save.FileName) And FileAttribute.ReadOnly) = FileAttribute.ReadOnly Then
+        If System.IO.File.Exists(CommonDialog1Save.FileName) AndAlso (GetAttr(CommonDialog1Save.FileName) And FileAttribute.ReadOnly) = FileAttribute.ReadOnly Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)
@@ -638,7 +640,7 @@ Save_Error:
 
 Save_Error:
 
-        If (GetAttr(CommonDialog1Save.FileName) And FileAttribute.ReadOnly) = FileAttribute.ReadOnly Then
+        If System.IO.File.Exists(CommonDialog1Save.FileName) AndAlso (GetAttr(CommonDialog1Save.FileName) And FileAttribute.ReadOnly) = FileAttribute.ReadOnly Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)

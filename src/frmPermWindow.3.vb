@@ -82,9 +82,9 @@ group_save:
 
 		If IsNumeric(I_value) = False Then GoTo sum_error
 		If InStr(I_value, ".") >= 1 Then GoTo sum_error
-		' The value is converted to Long so values past Int32 can be compared. For example,
+		' The value is converted to Double so values past Int32 can be compared. For example,
 		' "3000000000" gives 3000000000, which is above Int32.MaxValue, so slot 79 is restored.
-		If CLng(I_value) < Int32.MinValue Or CLng(I_value) > Int32.MaxValue Then
+		If CDbl(I_value) < Int32.MinValue Or CDbl(I_value) > Int32.MaxValue Then
 			GoTo sum_range_error
 		End If
 
@@ -115,14 +115,15 @@ Sum_save:
 		If form_loaded Then
 			I_value = Trim(txtCustomMB.Text)
 			Select Case I_value
-				Case "+", "-" : txtCustomMB.Text = "" '  plus minus sign is ok
+				Case "+", "-" : txtCustomMB.Text = "" : Exit Sub '  plus minus sign is ok
 				Case "" : GoTo Custom_save 'erasing is ok
 			End Select
 
 			If IsNumeric(I_value) = False Then GoTo Custom_error
 			If InStr(I_value, ".") >= 1 Then GoTo Custom_error
 			' For example, "0" or "-5" reaches here and is below 1, so slot 77 is restored.
-			If CInt(I_value) < 1 Then GoTo Custom_range_error
+			If CDbl(I_value) > Int32.MaxValue Then GoTo Custom_error
+			If CDbl(I_value) < 1 Then GoTo Custom_range_error
 
 			GoTo Custom_save
 
@@ -141,6 +142,7 @@ Custom_save:
 			' counts as 1 MB. Megabytes here are decimal: "25" gives 25 * 1000000 = 25,000,000
 			' bytes.
 			txtCustomMB.Text = Trim(txtCustomMB.Text)
+			Str_Config(77) = Trim(txtCustomMB.Text)
 			If rbCustomMB.Checked Then
 				If txtCustomMB.Text = "" Then
 					Perm_Byte_Limit = 1000000

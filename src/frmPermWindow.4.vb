@@ -23,6 +23,13 @@ Partial Friend Class frmPermWindow
         ' early.
         DoIt_Clicked = True
 
+        If pm_DoIt_in_process Then
+            ' This is a re-entry guard. DoEvents calls made during a run let another click reach
+            ' this handler, and such a click returns here without starting a second generation.
+            Exit Sub
+        End If
+        StrBuf_char_count = 0
+
         ' An empty custom limit defaults to "1". A value above 2147 is rejected, reset to "1", and
         ' the whole run is abandoned before any output state changes.
         If rbCustomMB.Checked = True Then
@@ -54,12 +61,6 @@ Partial Friend Class frmPermWindow
         Dim StrBuf_COLL As New System.Text.StringBuilder("", 2000)
         '
         Dim StrBuf_All As New System.Text.StringBuilder("", 1000000)
-        '
-        If pm_DoIt_in_process Then
-            ' This is a re-entry guard. DoEvents calls made during a run let another click reach
-            ' this handler, and such a click returns here without starting a second generation.
-            Exit Sub
-        End If
         '
         pm_DoIt_in_process = True
         '
@@ -545,6 +546,9 @@ exit_cmdDoIt_Click:
 Exit_Visit_Setup_and_Run:
         '
         MsgBox("VSR_Err: " & Err.Description)
+        If Not Save_to_RAM Then
+            FileClose(pm_Output_FileNumber)
+        End If
         '
     End Sub
     '
@@ -621,8 +625,8 @@ Exit_Visit_Setup_and_Run:
     End Function
     '
     Private Function Save_Changes_Query() As Boolean
-        ' The function returns True only for Cancel, which tells the caller to abandon its action.
-        ' Yes saves through mnuSave_Click, and both Yes and No return False.
+        ' The function returns True for Cancel, or when a chosen save does not complete, which tells
+        ' the caller to abandon its action. Yes saves through mnuSave_Click; No returns False.
         If IsChange_to__Spec_Text_after_Load_or_Save() Then
             ' The form is brought forward so that the prompt appears over it.
             Me.Show()
@@ -636,6 +640,10 @@ Exit_Visit_Setup_and_Run:
             ' MsgBox returns 6 for Yes, 7 for No and 2 for Cancel.
             If Ans = 6 Then 'YES
                 Call mnuSave_Click(mnuSave, New System.EventArgs())
+                If IsChange_to__Spec_Text_after_Load_or_Save() Then
+                    Save_Changes_Query = True
+                    Exit Function
+                End If
             ElseIf Ans = 7 Then
                 'Continue With Load No Save
             ElseIf Ans = 2 Then 'CANCEL

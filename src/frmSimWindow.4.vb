@@ -328,7 +328,7 @@ Partial Friend Class frmSimWindow
         ' written only when the window really closes.
         cancel = Save_Changes_Query()
         If cancel = False Then Save_Config()
-        RemoveHandler txtEquation.LinkClicked, AddressOf Link_Clicked
+        If cancel = False Then RemoveHandler txtEquation.LinkClicked, AddressOf Link_Clicked
         eventArgs.Cancel = cancel
     End Sub
 
@@ -378,8 +378,8 @@ Partial Friend Class frmSimWindow
     Private Sub mnuEdit_DropDownOpened(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEdit.DropDownOpened
         mnuUndoEdit.Enabled = txtEquation.CanUndo
         mnuRedoEdit.Enabled = txtEquation.CanRedo
-        mnuUndo.Enabled = txtEquation.CanUndo
-        mnuRedo.Enabled = txtEquation.CanRedo
+        mnuUndo.Enabled = DoPtr < UBound(UndoRedoStack) AndAlso UndoRedoStack(DoPtr + 1) <> ""
+        mnuRedo.Enabled = DoPtr > 0
 
         If txtEquation_InFocus Then
             mnuCut.Enabled = (txtEquation.SelectionLength > 0)
@@ -387,7 +387,9 @@ Partial Friend Class frmSimWindow
             mnuPaste.Enabled = True
             mnuSelectAll.Enabled = True
         ElseIf txtResult_InFocus Then
+            mnuCut.Enabled = False
             mnuCopy.Enabled = (txtResult.SelectionLength > 0)
+            mnuPaste.Enabled = False
             mnuSelectAll.Enabled = True
         Else
             mnuCut.Enabled = False
@@ -589,7 +591,7 @@ openERR:
 ErrorHandler:
         ' A save error on a read-only file gets its own message. All other errors show the system
         ' description.
-        If (GetAttr(Rqmts_Spec_File_Name) And FileAttribute.ReadOnly) = FileAttribute.ReadOnly Then
+        If System.IO.File.Exists(Rqmts_Spec_File_Name) AndAlso (GetAttr(Rqmts_Spec_File_Name) And FileAttribute.ReadOnly) = FileAttribute.ReadOnly Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)
@@ -629,7 +631,7 @@ ErrorHandler:
 
         'Error Handler
 ErrorHandler:
-        If (GetAttr(CommonDialog1Save.FileName) And FileAttribute.ReadOnly) = FileAttribute.ReadOnly Then
+        If System.IO.File.Exists(CommonDialog1Save.FileName) AndAlso (GetAttr(CommonDialog1Save.FileName) And FileAttribute.ReadOnly) = FileAttribute.ReadOnly Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)
@@ -673,7 +675,7 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
-        If (GetAttr(CommonDialog1Save.FileName) And FileAttribute.ReadOnly) = FileAttribute.ReadOnly Then
+        If System.IO.File.Exists(fname) AndAlso (GetAttr(fname) And FileAttribute.ReadOnly) = FileAttribute.ReadOnly Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)

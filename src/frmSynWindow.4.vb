@@ -312,9 +312,8 @@ Partial Friend Class frmSynWindow
 
             If Not Retry_Unload Then
                 Call Save_Config()
+                RemoveHandler txtEquation.LinkClicked, AddressOf Link_Clicked
             End If
-
-            RemoveHandler txtEquation.LinkClicked, AddressOf Link_Clicked
         Else
             ' When cmdDoIt is disabled, this handler always cancels the close and only sets
             ' Fall_thru_and_Terminate to True.
@@ -347,7 +346,9 @@ Partial Friend Class frmSynWindow
             mnuPaste.Enabled = True
             mnuSelectAll.Enabled = True
         ElseIf txtResult_InFocus = True Then
+            mnuCut.Enabled = False
             mnuCopy.Enabled = txtResult.SelectionLength > 0
+            mnuPaste.Enabled = False
             mnuSelectAll.Enabled = True
         Else
             mnuCut.Enabled = False
@@ -612,7 +613,7 @@ CancelOpen:
 Save_Error:
         ' GetAttr returns a bit mask, and a non-zero And with ReadOnly chooses the read-only
         ' message over the general error text.
-        If GetAttr(Rqmts_Spec_File_Name) And FileAttribute.ReadOnly Then
+        If IO.File.Exists(Rqmts_Spec_File_Name) AndAlso (GetAttr(Rqmts_Spec_File_Name) And FileAttribute.ReadOnly) <> 0 Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)
@@ -652,7 +653,7 @@ Save_Error:
         Exit Sub
 
 cancel_save_input:
-        If GetAttr(CommonDialog1Save.FileName) And FileAttribute.ReadOnly Then
+        If IO.File.Exists(CommonDialog1Save.FileName) AndAlso (GetAttr(CommonDialog1Save.FileName) And FileAttribute.ReadOnly) <> 0 Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)
@@ -707,7 +708,7 @@ cancel_save_input:
         Exit Sub
 
 cancel_save_output:
-        If GetAttr(CommonDialog1Save.FileName) And FileAttribute.ReadOnly Then
+        If IO.File.Exists(Save_file_name) AndAlso (GetAttr(Save_file_name) And FileAttribute.ReadOnly) <> 0 Then
             MsgBox("File is Read-Only")
         Else
             MsgBox("Save Error: " & Err.Description)

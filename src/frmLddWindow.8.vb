@@ -554,8 +554,8 @@ ErrorHandler:
     End Sub
     ''' <summary>
     ''' Asks to save only when the text differs from the snapshot taken at the last load or save and
-    ''' no spec errors are counted. It returns True only for Cancel, which tells the caller to stop.
-    ''' Yes saves through the menu handler and returns False, and No also returns False.
+    ''' no spec errors are counted. It returns True for Cancel, or when a chosen save does not
+    ''' complete, which tells the caller to stop. Yes saves through the menu handler; No returns False.
     ''' </summary>
     Private Function Save_Changes_Query() As Boolean
         If Spec_Text_after_Load_or_Save <> spec.in_str And spec.ERROR_COUNT = 0 Then 'make sure no error condition pending
@@ -565,7 +565,7 @@ ErrorHandler:
             Select Case MsgBox("Save changes to Design?", MsgBoxStyle.YesNoCancel, " Logic Designer - Draw")
                 Case MsgBoxResult.Yes
                     Call mnuSave_Click(mnuSave, New System.EventArgs())
-                    Return False
+                    Return Spec_Text_after_Load_or_Save <> spec.in_str
                 Case MsgBoxResult.No
                 Case MsgBoxResult.Cancel
                     Return True

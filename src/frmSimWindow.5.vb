@@ -412,9 +412,9 @@ FormErrorHandler:
     End Sub
 
     ''' <summary>
-    ''' Returns True only when the user chooses Cancel, telling the caller to abort; Yes saves
-    ''' through mnuSave_Click and No discards. There is no prompt when the editor matches the last
-    ''' loaded or saved text.
+    ''' Returns True when the user chooses Cancel, or when a chosen save does not complete, telling
+    ''' the caller to abort; Yes saves through mnuSave_Click and No discards. There is no prompt
+    ''' when the editor matches the last loaded or saved text.
     ''' </summary>
     Private Function Save_Changes_Query() As Boolean
 
@@ -426,6 +426,7 @@ FormErrorHandler:
             response = MsgBox("Save changes to Input Specification?", MsgBoxStyle.YesNoCancel, " Simulation")
             If response = MsgBoxResult.Yes Then
                 mnuSave_Click(mnuSave, New System.EventArgs())
+                If Spec_Text_after_Load_or_Save <> txtEquation.Text Then Return True
 
             ElseIf response = MsgBoxResult.No Then
                 'do nothing

@@ -306,7 +306,8 @@ ErrorHandler:
 
     ''' <summary>
     ''' Prompts only when the spec differs from its last loaded or saved text; Yes saves and No
-    ''' discards, both returning False so the caller goes on, and only Cancel returns True.
+    ''' discards, returning False so the caller goes on, while Cancel, or a save that does not
+    ''' complete, returns True.
     ''' </summary>
     Private Function Save_Changes_Query() As Boolean
         'returns whether cancel was chosen (cancel = true, no cancel = false) 
@@ -321,6 +322,7 @@ ErrorHandler:
             If response = MsgBoxResult.Yes Then
                 'call Save function
                 mnuSave_Click(mnuSave, New System.EventArgs())
+                If Spec_Text_after_Load_or_Save <> txtEquation.Text Then Return True
             ElseIf response = MsgBoxResult.No Then
                 'proceed without saving edits
             ElseIf response = MsgBoxResult.Cancel Then

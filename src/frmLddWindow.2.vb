@@ -500,8 +500,7 @@ Partial Class frmLddWindow
         'mnuZoomNormal
         '
         Me.mnuZoomNormal.Name = "mnuZoomNormal"
-        Me.mnuZoomNormal.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.ShiftKey) _
-                    Or System.Windows.Forms.Keys.Space), System.Windows.Forms.Keys)
+        Me.mnuZoomNormal.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.D0), System.Windows.Forms.Keys)
         Me.mnuZoomNormal.Size = New System.Drawing.Size(177, 22)
         Me.mnuZoomNormal.Text = "Zoom 100%"
         '

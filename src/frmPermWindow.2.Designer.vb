@@ -1,3 +1,0 @@
-Partial Class frmPermWindow
-	Inherits System.Windows.Forms.Form
-End Class

@@ -463,9 +463,6 @@ Friend Class frmLddSimWaveforms
         DataWaveform = Replace(DataWaveform, vbLf, ".")
         DataWaveform = DataWaveform.TrimEnd("."c)
 
-        If Strings.Right(DataWaveform, 1) = "." Then
-            DataWaveform = Strings.Left(DataWaveform, Len(DataWaveform) - 1)
-        End If
         ' Rebuilt from the dotted form because the earlier wavlist had its inner spaces removed,
         ' while the write-back keeps them.
         wavlist = Split(DataWaveform, ".")

@@ -84,7 +84,7 @@ Partial Friend Class frmOptions
             Str_Config(94) = "1"
         End If
         ' Tab size takes effect at once, while the font size is only saved.
-        TabSize = CInt(txtSpaces.Text)
+        TabSize = tabSpaces
         Str_Config(95) = txtSpaces.Text
         Str_Config(96) = CStr(fs_font_sz_up_down)
         If (Not (fs_font_sz_up_down = Font_Size_SessionFixed)) Then

@@ -183,8 +183,9 @@ Err1:   MsgBox("Hyperlink Error: " & Err.Description)
 
     ''' <summary>
     ''' Shows frmMBox modally after sizing its text box 48 pixels narrower and 110 pixels shorter
-    ''' than the form. For OK, Yes and Cancel are hidden and OK is centred. OKCancel leaves the
-    ''' button layout as the form already has it.
+    ''' than the form. For OK, Yes and Cancel are hidden and OK is centred. OKCancel hides Yes and
+    ''' shows Cancel again beside OK, as the form has it, since an earlier OK box hid it and a hidden
+    ''' button is not moved when the form is resized.
     ''' </summary>
     Friend Sub MBox(prompt As String, Optional buttons As e_h.MBoxButton = e_h.MBoxButton.OK, Optional title As String = "",
                               Optional fwidth As Integer = 438, Optional fheight As Integer = 232)
@@ -206,6 +207,9 @@ Err1:   MsgBox("Hyperlink Error: " & Err.Description)
                 frmMBox.ButtonOK.Location = xy
 
             Case e_h.MBoxButton.OKCancel
+                frmMBox.ButtonYes.Visible = False
+                frmMBox.ButtonCancel.Location = New Point(frmMBox.ButtonOK.Left + 85, frmMBox.ButtonOK.Location.Y)
+                frmMBox.ButtonCancel.Visible = True
         End Select
 
         frmMBox.ShowDialog()

@@ -63,6 +63,16 @@ Public Class SharedWindowsTests
         Assert.False(other_buttons)
         Assert.Equal(580 - 48, f.txtHelp.Width)
         Assert.Equal(580 \ 2 - f.ButtonOK.Width \ 2 - 3, f.ButtonOK.Left)
+
+        ' An OK/Cancel box after it shows Cancel again, beside OK, and Cancel answers Cancel.
+        Dim cancel_beside_ok As Boolean = False
+        On_Shown(f, Sub()
+                        cancel_beside_ok = f.ButtonCancel.Visible AndAlso f.ButtonCancel.Left >= f.ButtonOK.Right
+                        Call If(f.ButtonCancel.Visible, f.ButtonCancel, f.ButtonOK).PerformClick()
+                    End Sub)
+        MBox("Go on?", e_h.MBoxButton.OKCancel)
+        Assert.True(cancel_beside_ok)
+        Assert.Equal(DialogResult.Cancel, f.DialogResult)
     End Sub
 
     <Fact>

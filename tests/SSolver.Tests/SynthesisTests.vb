@@ -207,6 +207,13 @@ Public Class SynthesisTests
     End Sub
 
     <Fact>
+    Public Sub Every_ascending_choice_of_inverter_inputs_is_tried()
+        ' the inverters must take A and C: after A, the last row's second choice
+        Assert.Contains("(1) Y = (not C and (B and not A));", Batch("PARTS inv=2 and=2" & vbCrLf & "IN_OUT_SIGNALS" & vbCrLf &
+            " A 01010101;" & vbCrLf & " B 00110011;" & vbCrLf & " C 00001111;" & vbCrLf & " Y 00100000;" & vbCrLf))
+    End Sub
+
+    <Fact>
     Public Sub A_clock_held_inactive_is_tied_low()
         Dim spec As SpecRecord = Circuit(True, False, Logic_Primitive_type.dff)
         For col As Integer = 1 To 2
